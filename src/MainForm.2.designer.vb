@@ -1,0 +1,56 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panVariationB As System.Windows.Forms.Panel
+    Friend WithEvents picVariationB As System.Windows.Forms.PictureBox
+    Friend WithEvents lblVariationB As System.Windows.Forms.Label
+    Friend WithEvents panVariationA As System.Windows.Forms.Panel
+    Friend WithEvents lblOriginalFilename As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NavigationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PreviousToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LatestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateAllThumbToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblIDInfo As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents CreateNewDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lblStar5 As System.Windows.Forms.Label
+    Friend WithEvents lblStar4 As System.Windows.Forms.Label
+    Friend WithEvents lblStar2 As System.Windows.Forms.Label
+    Friend WithEvents lblStar3 As System.Windows.Forms.Label
+    Friend WithEvents lblStar1 As System.Windows.Forms.Label
+    Friend WithEvents lblStar0 As System.Windows.Forms.Label
+    Friend WithEvents OpenDataBaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteCurrentPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddImageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyInfoToClipboardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtTotalDays As System.Windows.Forms.TextBox
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents SQLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenumberIDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VersionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mdtDate As AstroNote2.MyDateTimePicker
+    Friend WithEvents togBinning1 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning2 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning5 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning4 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning3 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning8 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning7 As AstroNote2.ToggleLabel
+    Friend WithEvents togBinning6 As AstroNote2.ToggleLabel
+    Friend WithEvents HIstoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

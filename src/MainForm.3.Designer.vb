@@ -1,0 +1,56 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ResizeAllImagesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AdminToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents btnSearch As Button
+    Friend WithEvents btnLast As Button
+    Friend WithEvents btnNext As Button
+    Friend WithEvents btnPrevious As Button
+    Friend WithEvents btnNewPage As Button
+    Friend WithEvents flowPrevNextThumbs As FlowLayoutPanel
+    Friend WithEvents lblVersion As Label
+    Friend WithEvents ContextMenuStripMainImage As ContextMenuStrip
+    Friend WithEvents CopyShootingDataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CopyImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LanguageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnuLangJapanese As ToolStripMenuItem
+    Friend WithEvents mnuLangEnglish As ToolStripMenuItem
+    Friend WithEvents lblOriginalFileLabel As Label
+    Friend WithEvents InputSerealKeyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents lblLicenseStatus As Label
+    Friend WithEvents btnBack As Button
+    Friend WithEvents lblSubTotalExposure4 As Label
+    Friend WithEvents lblSubTotalExposure3 As Label
+    Friend WithEvents lblSubTotalExposure2 As Label
+    Friend WithEvents lblSubTotalExposure1 As Label
+    Friend WithEvents lblSubTotalExposure8 As Label
+    Friend WithEvents lblSubTotalExposure7 As Label
+    Friend WithEvents lblSubTotalExposure6 As Label
+    Friend WithEvents lblSubTotalExposure5 As Label
+    Friend WithEvents lblEnSec8 As Label
+    Friend WithEvents lblEnSec7 As Label
+    Friend WithEvents lblEnSec6 As Label
+    Friend WithEvents lblEnSec5 As Label
+    Friend WithEvents lblEnSec4 As Label
+    Friend WithEvents lblEnSec3 As Label
+    Friend WithEvents lblEnSec2 As Label
+    Friend WithEvents lblEnSec1 As Label
+    Friend WithEvents PasteFromClipboardToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents lblNights As Label
+    Friend WithEvents ToolStripMenuItem5 As ToolStripSeparator
+    Friend WithEvents Rotate180ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RotateLeftToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RotateRightToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripSeparator
+    Friend WithEvents RemoveCurrentImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RemoveImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents txtMosaicX As TextBox
+    Friend WithEvents lblMosaic As Label
+    Friend WithEvents txtMosaicY As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents GotoWEBSiteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem8 As ToolStripSeparator
+End Class
