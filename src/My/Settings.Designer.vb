@@ -44,14 +44,232 @@ Namespace My
             End Get
         End Property
         
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
          Global.System.Configuration.DefaultSettingValueAttribute("R:\home\vb6\AstroNote2\astronote2be.accdb")>  _
-        Public ReadOnly Property DBFileFullPath() As String
+        Public Property DBFileFullPath() As String
             Get
                 Return CType(Me("DBFileFullPath"),String)
             End Get
+            Set
+                Me("DBFileFullPath") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property UpdateRequired() As Boolean
+            Get
+                Return CType(Me("UpdateRequired"),Boolean)
+            End Get
+            Set
+                Me("UpdateRequired") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property UICulture() As String
+            Get
+                Return CType(Me("UICulture"),String)
+            End Get
+            Set
+                Me("UICulture") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property latestFile() As String
+            Get
+                Return CType(Me("latestFile"),String)
+            End Get
+            Set
+                Me("latestFile") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+        Public Property MainFormSize() As Global.System.Drawing.Size
+            Get
+                Return CType(Me("MainFormSize"),Global.System.Drawing.Size)
+            End Get
+            Set
+                Me("MainFormSize") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+        Public Property MainFormLocation() As Global.System.Drawing.Point
+            Get
+                Return CType(Me("MainFormLocation"),Global.System.Drawing.Point)
+            End Get
+            Set
+                Me("MainFormLocation") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>  _
+        Public Property ThumbnailFormSize() As Global.System.Drawing.Size
+            Get
+                Return CType(Me("ThumbnailFormSize"),Global.System.Drawing.Size)
+            End Get
+            Set
+                Me("ThumbnailFormSize") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("50")>  _
+        Public Property MaxSearchResult() As Integer
+            Get
+                Return CType(Me("MaxSearchResult"),Integer)
+            End Get
+            Set
+                Me("MaxSearchResult") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField1() As Boolean
+            Get
+                Return CType(Me("chkSearchField1"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField1") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField2() As Boolean
+            Get
+                Return CType(Me("chkSearchField2"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField2") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField3() As Boolean
+            Get
+                Return CType(Me("chkSearchField3"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField3") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField4() As Boolean
+            Get
+                Return CType(Me("chkSearchField4"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField4") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField5() As Boolean
+            Get
+                Return CType(Me("chkSearchField5"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField5") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField6() As Boolean
+            Get
+                Return CType(Me("chkSearchField6"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField6") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField7() As Boolean
+            Get
+                Return CType(Me("chkSearchField7"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField7") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField8() As Boolean
+            Get
+                Return CType(Me("chkSearchField8"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField8") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField9() As Boolean
+            Get
+                Return CType(Me("chkSearchField9"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField9") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField10() As Boolean
+            Get
+                Return CType(Me("chkSearchField10"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField10") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+        Public Property chkSearchField11() As Boolean
+            Get
+                Return CType(Me("chkSearchField11"),Boolean)
+            End Get
+            Set
+                Me("chkSearchField11") = value
+            End Set
         End Property
     End Class
 End Namespace
