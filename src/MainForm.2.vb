@@ -222,6 +222,8 @@ Partial Public Class MainForm
 
             ' レコードを削除
             ExecuteNonQuery($"DELETE FROM ImageData WHERE ID = {deleteID}")
+            ' 削除したページの未保存の変更は捨てる
+            IsDirty = False
 
             ' コレクション再作成
             IDOrderedList.RemoveAll(Function(x) x.ID = deleteID)
@@ -240,6 +242,7 @@ Partial Public Class MainForm
                 ' 全てのレコードが削除された場合の処理
                 Me.CurrentID = 0
                 Me.CurrentIndex = -1
+                ClearDisplay()
                 Exit Sub
             End If
 

@@ -250,9 +250,9 @@ Partial Public Class MainForm
         If CurrentID <> 0 Then
             Dim toggleLabel = TryCast(sender, ToggleLabel)
             If toggleLabel IsNot Nothing Then
-                Dim index As String = toggleLabel.Name.Replace("togBinning", "")
-                ' Only toggles named "togBinning" followed by a number mark the record dirty, and
-                ' only while a record is loaded.
+                Dim index As String = toggleLabel.Name.Replace("togBinning", "").TrimStart("B"c)
+                ' Toggles named "togBinning" or "togBinningB" followed by a number mark the record
+                ' dirty, only while a record is loaded.
                 If IsNumeric(index) Then IsDirty = True
             End If
         End If

@@ -413,6 +413,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ApplyLocalization()
+        ' 翻訳による表示の変化をページの変更にしないよう、先に保存して後で再表示する
+        If IsDirty Then SaveCurrentRecord()
+        IgnoreDateChange = True
         TranslationHelper.ApplyTranslationToForm(Me)
         TranslationHelper.ApplyTranslationToToolTips(Me, ToolTip1)
         TranslationHelper.ApplyTranslationToMenuStrip(MenuStrip1, Me.Name)
@@ -433,6 +436,11 @@ Partial Public Class MainForm
         ' The link shows the language to switch to, not the current one.
         lnkLanguage.Text = TranslationHelper.IfEn("日本語", "English")
 
+        ' 選んだ言語を次回の起動に引き継ぐ
+        My.Settings.UICulture = TranslationManager.CurrentLanguage
+        My.Settings.Save()
+        IgnoreDateChange = False
+        If CurrentID <> 0 Then DisplayRecordByID(CurrentID)
         CalculateExposureTotals()
 
     End Sub
@@ -460,6 +468,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub UpdateLicenseStatusLabel()
+        SerealKeyClass.LoadLicenseState()
+        AdminToolStripMenuItem.Visible = SerealKeyClass.IsAdmin()
         Dim daysLeft As Integer? = Nothing
         Dim expDate As Date = Nothing
         Dim statusText As String = ""

@@ -86,8 +86,10 @@ Partial Public Class MainForm
             ' With MaxSelectionCount set to 1, the range is pinned to the single clicked day.
             cal.SetSelectionRange(ev.Start, ev.Start)
             Dim D = ev.Start
+            lstDates.Items.Add(D.ToString("yyyy/MM/dd"))
 
             SortListBoxDescending(lstDates)
+            UpdateTotalDays()
 
             Try
                 popupForm.Close()

@@ -9,13 +9,9 @@ Partial Public Class MainForm
     Public dbFileFullPath As String
 
     ' IDの日時情報
-    Private IDOrderedList As List(Of IDDateTimeInfo)
+    Private IDOrderedList As New List(Of IDDateTimeInfo)
 
-    ''' <summary>
-    ''' This list and IDOrderedList are Nothing until assigned, so reading Count or an item before
-    ''' then throws a NullReferenceException.
-    ''' </summary>
-    Private DispOrderedList As List(Of IDDateTimeInfo)
+    Private DispOrderedList As New List(Of IDDateTimeInfo)
 
     ''' <summary>
     ''' Starts at 0, which is also the first position of a zero-based List, so the value alone does

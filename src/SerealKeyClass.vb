@@ -9,6 +9,27 @@ Public Class SerealKeyClass
     Private Sub New()
     End Sub
 
+    ''' <summary>
+    ''' 保存されたシリアルキー（AstroNote2用、なければFlatAidePro用）を読み込み、ライセンス状態を設定する
+    ''' </summary>
+    Public Shared Sub LoadLicenseState()
+        Dim id As Integer
+        Dim expire As DateTime
+        If ParseSereal(eCategory.AstroNote2, CStr(LoadAstroNote2SerealKey()), id, expire) Then
+            Category = eCategory.AstroNote2
+        ElseIf ParseFAPSereal(LoadFAPSerealKey(), id, expire) Then
+            Category = eCategory.FlatAidePRO
+        Else
+            Condition = eLicenseCondition.Invalid
+            SerealID = 0
+            ExpireDate = DateTime.MinValue
+            Return
+        End If
+        SerealID = id
+        ExpireDate = expire
+        Condition = If(deniedList.Contains(id), eLicenseCondition.Denied, eLicenseCondition.Valid)
+    End Sub
+
     Public Shared Function IsAdmin() As Boolean
         Return Condition = eLicenseCondition.Valid And SerealID = 1
     End Function

@@ -47,7 +47,7 @@ Public Class Thumbnail
         imageFolder = Path.Combine(Path.GetDirectoryName(dbFileFullPath), "img\Thumb")
         ' Must run before any search, because results are ID lists mapped onto allRecords. IDs
         ' missing from allRecords are dropped and do not count toward the cap.
-        LoadRecordDataEarly()
+        If Not dataLoaded Then LoadRecordDataEarly() ' 二重ロード防止
         ' -- 任意の初期処理（軽量に）
         ' Find the favorite stars
         For i As Integer = 0 To 5
@@ -203,9 +203,6 @@ Public Class Thumbnail
         Next
     End Sub
     Public Sub LoadRecordDataEarly()
-        ' Once loaded, the data is never re-read, so database changes reach this form only through
-        ' UpdateRecord and DeleteRecordByID.
-        If dataLoaded Then Exit Sub ' 二重ロード防止 dataloaded=true
         Dim sw As New Stopwatch()
         sw.Start()
         ' DB から全件の必要情報を取得
@@ -266,6 +263,7 @@ Public Class Thumbnail
         ' leaves the other intact, but a field edited on a record shows in both.
         allRecords = records.ToList()
         dataLoaded = True
+        RaiseEvent InitializationCompleted(Me, EventArgs.Empty)
     End Sub
     Private Function SafeGetString(row As DataRow, columnName As String) As String
         If row.Table.Columns.Contains(columnName) AndAlso Not IsDBNull(row(columnName)) Then

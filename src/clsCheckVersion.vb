@@ -33,7 +33,7 @@ Public Class clsCheckVersion
 
         Dim historyfile As String = TranslationHelper.IfEn("history_en.txt", "history.txt")
         Try
-            Dim URL As String = $"http://www.update-site.example/AstroNote2/{historyfile}"
+            Dim URL As String = $"{AstroNote2_UPDATEURL}/{historyfile}"
 
             Dim d As New WebClient()
             Try
