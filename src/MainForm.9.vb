@@ -140,13 +140,8 @@ Partial Public Class MainForm
     Private Sub DisplayRecordByID(id As Integer)
         If IsDirty Then SaveCurrentRecord()
 
-        Dim db As DAO.Database = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
-        Dim rs As DAO.Recordset = db.OpenRecordset($"SELECT * FROM ImageData WHERE ID = {id}", DAO.RecordsetTypeEnum.dbOpenSnapshot)
-        If rs.EOF Then
-            rs.Close()
-            db.Close()
-            Exit Sub
-        End If
+        Dim row As DataRow = ReadRecord(dbFileFullPath, id)
+        If row Is Nothing Then Exit Sub
 
         ' 戻る履歴
         If Not isNavigatingBack AndAlso CurrentID <> 0 AndAlso CurrentID <> id Then navigationStack.Push(CurrentID)
@@ -154,62 +149,60 @@ Partial Public Class MainForm
 
         IgnoreDateChange = True
         Try
-            txtTarget.Text = SafeStr(rs.Fields("Title"))
-            cboLocation.Text = SafeStr(rs.Fields("Location"))
-            Dim kind = SafeStr(rs.Fields("ObjectType"))
+            txtTarget.Text = SafeStr(row("Title"))
+            cboLocation.Text = SafeStr(row("Location"))
+            Dim kind = SafeStr(row("ObjectType"))
             cboKind.Text = If(TranslationManager.T("MainForm.cboKind.Item." & kind), kind)
-            Dim constellation = SafeStr(rs.Fields("Constellation"))
+            Dim constellation = SafeStr(row("Constellation"))
             cboConstellation.Text = If(TranslationManager.T("MainForm.cboConstellation.Item." & constellation), constellation)
-            txtTag.Text = SafeStr(rs.Fields("Tags"))
-            rtxMemo.Text = SafeStr(rs.Fields("Memo"))
-            txtProcess.Text = SafeStr(rs.Fields("Processing"))
-            cboTelescope.Text = SafeStr(rs.Fields("Telescope"))
-            cboCamera.Text = SafeStr(rs.Fields("Camera"))
-            cboGuide.Text = SafeStr(rs.Fields("Guiding"))
-            cboMount.Text = SafeStr(rs.Fields("Mount"))
-            txtCoolingTemp.Text = SafeStr(rs.Fields("CoolingTemp"))
-            cboTelescopeB.Text = SafeStr(rs.Fields("TelescopeB"))
-            cboCameraB.Text = SafeStr(rs.Fields("CameraB"))
-            cboGuideB.Text = SafeStr(rs.Fields("GuidingB"))
-            cboMountB.Text = SafeStr(rs.Fields("MountB"))
-            txtCoolingTempB.Text = SafeStr(rs.Fields("CoolingTempB"))
+            txtTag.Text = SafeStr(row("Tags"))
+            rtxMemo.Text = SafeStr(row("Memo"))
+            txtProcess.Text = SafeStr(row("Processing"))
+            cboTelescope.Text = SafeStr(row("Telescope"))
+            cboCamera.Text = SafeStr(row("Camera"))
+            cboGuide.Text = SafeStr(row("Guiding"))
+            cboMount.Text = SafeStr(row("Mount"))
+            txtCoolingTemp.Text = SafeStr(row("CoolingTemp"))
+            cboTelescopeB.Text = SafeStr(row("TelescopeB"))
+            cboCameraB.Text = SafeStr(row("CameraB"))
+            cboGuideB.Text = SafeStr(row("GuidingB"))
+            cboMountB.Text = SafeStr(row("MountB"))
+            txtCoolingTempB.Text = SafeStr(row("CoolingTempB"))
             For Each sysName In {"A", "B"}
                 Dim col As String = If(sysName = "A", "", "B")
                 For i As Integer = 1 To 8
                     SetFrameData(sysName, i, New FrameData With {
-                        .Filter = SafeStr(rs.Fields($"Filter{col}{i}")),
-                        .Exposure = SafeStr(rs.Fields($"ExposureSec{col}{i}")),
-                        .Count = SafeStr(rs.Fields($"FrameCount{col}{i}")),
-                        .Binning = SafeInt(rs.Fields($"Binning{col}{i}")) > 1
+                        .Filter = SafeStr(row($"Filter{col}{i}")),
+                        .Exposure = SafeStr(row($"ExposureSec{col}{i}")),
+                        .Count = SafeStr(row($"FrameCount{col}{i}")),
+                        .Binning = SafeInt(row($"Binning{col}{i}")) > 1
                     })
                 Next
             Next
-            txtMosaicX.Text = SafeStr(rs.Fields("MosaicX"))
-            txtMosaicY.Text = SafeStr(rs.Fields("MosaicY"))
-            CsvToDates(lstDates, SafeStr(rs.Fields("CaptureDates")))
-            txtTotalDays.Text = SafeStr(rs.Fields("TotalNights"))
+            txtMosaicX.Text = SafeStr(row("MosaicX"))
+            txtMosaicY.Text = SafeStr(row("MosaicY"))
+            CsvToDates(lstDates, SafeStr(row("CaptureDates")))
+            txtTotalDays.Text = SafeStr(row("TotalNights"))
 
             ' 撮影日と開始時刻
-            CurrentDate = SafeDate(rs.Fields("CaptureDate")).Date
-            Dim startTime = rs.Fields("StartTime").Value
+            CurrentDate = SafeDate(row("CaptureDate")).Date
+            Dim startTime = row("StartTime")
             mdtDate.TimeEnabled = Not IsDBNull(startTime)
             mdtDate.Value = If(IsDBNull(startTime), CurrentDate, CurrentDate + CDate(startTime).TimeOfDay)
 
             ' 画像
-            Dim selectedIndex As Integer = SafeInt(rs.Fields("SelectedImageIndex"))
+            Dim selectedIndex As Integer = SafeInt(row("SelectedImageIndex"))
             Dim imgFolder As String = Path.Combine(Path.GetDirectoryName(dbFileFullPath), "img")
             Dim pictureBoxes() As PictureBox = {picVariationA, picVariationB, picVariationC, picVariationD}
             For i As Integer = 0 To 3
-                SetImageUnlocked(pictureBoxes(i), Path.Combine(imgFolder, "Thumb", SafeStr(rs.Fields($"Image{Chr(65 + i)}"))))
+                SetImageUnlocked(pictureBoxes(i), Path.Combine(imgFolder, "Thumb", SafeStr(row($"Image{Chr(65 + i)}"))))
             Next
-            SetImageUnlocked(picMain, Path.Combine(imgFolder, SafeStr(rs.Fields($"Image{Chr(65 + selectedIndex)}"))))
-            lblOriginalFilename.Text = SafeStr(rs.Fields($"OriginalImage{Chr(65 + selectedIndex)}"))
+            SetImageUnlocked(picMain, Path.Combine(imgFolder, SafeStr(row($"Image{Chr(65 + selectedIndex)}"))))
+            lblOriginalFilename.Text = SafeStr(row($"OriginalImage{Chr(65 + selectedIndex)}"))
 
-            ShowFavoriteStars(SafeInt(rs.Fields("Favorite")))
+            ShowFavoriteStars(SafeInt(row("Favorite")))
         Finally
             IgnoreDateChange = False
-            rs.Close()
-            db.Close()
         End Try
 
         CurrentID = id
@@ -222,6 +215,23 @@ Partial Public Class MainForm
         CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = id)
         UpdateThumbnailStrip(CurrentIndex)
     End Sub
+
+    ''' <summary>
+    ''' 指定IDの行を読む（無ければ Nothing）
+    ''' </summary>
+    Public Shared Function ReadRecord(dbPath As String, id As Integer) As DataRow
+        Using conn As New OleDb.OleDbConnection($"Provider=Microsoft.Jet.OLEDB.4.0;Data Source={dbPath};")
+            conn.Open()
+            Using cmd As New OleDb.OleDbCommand("SELECT * FROM ImageData WHERE ID = ?", conn)
+                cmd.Parameters.AddWithValue("@p0", id)
+                Dim table As New DataTable()
+                Using adapter As New OleDb.OleDbDataAdapter(cmd)
+                    adapter.Fill(table)
+                End Using
+                Return table.Rows.Cast(Of DataRow)().FirstOrDefault()
+            End Using
+        End Using
+    End Function
 
     ' ファイルをロックせずに画像を表示する（ファイルが無ければ空にする）
     Private Sub SetImageUnlocked(pic As PictureBox, filePath As String)

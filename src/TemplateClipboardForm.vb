@@ -53,29 +53,22 @@ Public Class TemplateClipboardForm
         Dim text As String = templates(selectedIndex)
 
         Try
-            Dim db = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
-            Dim rs = db.OpenRecordset($"SELECT * FROM ImageData WHERE ID = {OwnerMainForm.CurrentID}", DAO.RecordsetTypeEnum.dbOpenSnapshot)
-            If rs.EOF Then
-                rs.Close()
-                db.Close()
-                Return Nothing
-            End If
+            Dim row As DataRow = MainForm.ReadRecord(dbFileFullPath, OwnerMainForm.CurrentID)
+            If row Is Nothing Then Return Nothing
 
             ' テンプレート中の {列名} を列の値で置き換える（該当する列がなければそのまま）
-            For Each f As DAO.Field In rs.Fields
+            For Each col As DataColumn In row.Table.Columns
                 Dim value As String
-                Dim v = f.Value
-                If f.Name = "CaptureDate" AndAlso Not IsDBNull(v) AndAlso IsDate(v) Then
+                Dim v = row(col)
+                If col.ColumnName = "CaptureDate" AndAlso Not IsDBNull(v) Then
                     value = CDate(v).ToString("yyyy/MM/dd")
-                ElseIf f.Name = "StartTime" AndAlso Not IsDBNull(v) AndAlso IsDate(v) Then
+                ElseIf col.ColumnName = "StartTime" AndAlso Not IsDBNull(v) Then
                     value = CDate(v).ToString("HH:mm")
                 Else
-                    value = Utility.SafeStr(f)
+                    value = Utility.SafeStr(v)
                 End If
-                text = text.Replace("{" & f.Name & "}", value)
+                text = text.Replace("{" & col.ColumnName & "}", value)
             Next
-            rs.Close()
-            db.Close()
         Catch ex As Exception
             Return Nothing
         End Try
