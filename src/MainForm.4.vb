@@ -378,7 +378,7 @@ Partial Public Class MainForm
             End Using
 
             ' --- サムネイル保存 ---
-            Dim thumbSavePath As String = Path.Combine(Path.GetDirectoryName(dbFileFullPath), "img\Thumb", imgFileName)
+            Dim thumbSavePath As String = Path.Combine(Path.GetDirectoryName(dbFileFullPath), "img", "Thumb", imgFileName)
             ' The thumbnail is made from the source file, not from the resized copy.
             ImageHelper.SaveThumbnailImage(filePath, thumbSavePath, 120)
 

@@ -39,13 +39,13 @@ Partial Public Class MainForm
         XPosOfcboExposureJa = txtExposure1.Left
         XPosOftxtExposureEn = txtExposureEnDummy.Left
         XPosOflblSecJa = lblSec1.Left
-        XPosOflblSecEn = txtCountEnDummy.Right
+        XPosOflblSecEn = lblSec1.Left
         XPosOftxtCountJa = txtCount1.Left
         XPosOftxtCountEn = txtCountEnDummy.Left
         XPosOfcboExposureBJa = txtExposureB1.Left
         XPosOftxtExposureBEn = txtExposureEnDummyB.Left
         XPosOflblSecBJa = lblSecB1.Left
-        XPosOflblSecBEn = txtCountEnDummyB.Right
+        XPosOflblSecBEn = lblSecB1.Left
         XPosOftxtCountBJa = txtCountB1.Left
         XPosOftxtCountBEn = txtCountEnDummyB.Left
 
@@ -70,6 +70,8 @@ Partial Public Class MainForm
             ClearDisplay()
             ClearDates()
         Else
+            ' 画像とサムネイルの保存先
+            Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(dbFileFullPath), "img", "Thumb"))
             ' 旧版のデータベースには無い列を追加
             Dim db As DAO.Database = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
             Dim tbl As DAO.TableDef = db.TableDefs("ImageData")

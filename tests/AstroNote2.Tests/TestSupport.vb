@@ -40,9 +40,12 @@ Friend Module TestSupport
         Return form
     End Function
 
-    Function GetField(form As Object, name As String) As Object
-        Return form.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(form)
-    End Function
+    ''' <summary>
+    ''' コントロールのイベントを起こす（例: Raise(label, "OnClick")）
+    ''' </summary>
+    Sub Raise(ctrl As Control, onMethod As String, Optional args As EventArgs = Nothing)
+        ctrl.GetType().GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {If(args, EventArgs.Empty)})
+    End Sub
 
     ''' <summary>
     ''' プログラムのイベント処理（Private）を、イベントが呼ぶのと同じ形で呼ぶ
@@ -54,21 +57,17 @@ Friend Module TestSupport
 End Module
 
 ''' <summary>
-''' 開いている間、現れたメッセージボックスに answer で答え、その本文を Messages に残す
+''' 開いている間、formTypeName のモーダルなフォームが現れるたびに handle を呼ぶ
 ''' </summary>
-Friend Class MessageBoxAnswerer
+Friend Class ModalHandler
     Implements IDisposable
 
-    Public ReadOnly Messages As New List(Of String)
     Private ReadOnly timer As New Timer With {.Interval = 50}
 
-    Public Sub New(answer As DialogResult)
+    Public Sub New(formTypeName As String, handle As Action(Of Form))
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                           Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                           f.DialogResult = answer
-                                       End If
+                                       If f.GetType().Name = formTypeName AndAlso f.Visible AndAlso f.Modal Then handle(f)
                                    Next
                                End Sub
         timer.Start()
@@ -76,6 +75,27 @@ Friend Class MessageBoxAnswerer
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' 開いている間、現れたメッセージボックスに answer で答え、その本文を Messages に残す
+''' </summary>
+Friend Class MessageBoxAnswerer
+    Inherits ModalHandler
+
+    Public ReadOnly Messages As List(Of String)
+
+    Public Sub New(answer As DialogResult)
+        Me.New(answer, New List(Of String))
+    End Sub
+
+    Private Sub New(answer As DialogResult, messages As List(Of String))
+        MyBase.New("MessageBoxForm", Sub(f)
+                                         messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                         f.DialogResult = answer
+                                     End Sub)
+        Me.Messages = messages
     End Sub
 End Class
 
@@ -90,5 +110,30 @@ Friend Module DatabaseFile
                 Return cmd.ExecuteScalar()
             End Using
         End Using
+    End Function
+End Module
+
+Friend Module DatabaseSetup
+    ''' <summary>
+    ''' データベースファイル（SQLite）に直接書いて、テストの前提のページを作る
+    ''' </summary>
+    Sub Execute(dbPath As String, sql As String)
+        Using conn As New Mono.Data.Sqlite.SqliteConnection($"Data Source={dbPath}")
+            conn.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' テンプレートのページ(ID 1, 2024-01-01)に加えて ID 2(2024-03-01) と ID 3(2024-02-01) を持つデータベース
+    ''' </summary>
+    Function DatabaseWithThreePages() As String
+        Dim dbPath = NewDatabase()
+        Execute(dbPath, "UPDATE ImageData SET Title = 'Oldest' WHERE ID = 1")
+        Execute(dbPath, "INSERT INTO ImageData (ID, CaptureDate, Title, Telescope, Favorite) VALUES (2, '2024-03-01 00:00:00', 'Newest M31', 'FSQ106', 4)")
+        Execute(dbPath, "INSERT INTO ImageData (ID, CaptureDate, Title, Favorite) VALUES (3, '2024-02-01 00:00:00', 'Middle M42', 1)")
+        Return dbPath
     End Function
 End Module
