@@ -41,6 +41,24 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' 再起動（Application.Exit）で終わる操作を、その終了が他のテストの画面処理に残らないよう別スレッドで行う
+    ''' </summary>
+    Sub OnOwnThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim worker As New Threading.Thread(Sub()
+                                               Try
+                                                   body()
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                           End Sub)
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
+        worker.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
     ''' コントロールのイベントを起こす（例: Raise(label, "OnClick")）
     ''' </summary>
     Sub Raise(ctrl As Control, onMethod As String, Optional args As EventArgs = Nothing)
