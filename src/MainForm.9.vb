@@ -66,7 +66,7 @@ Partial Public Class MainForm
         dbFileFullPath = My.Settings.DBFileFullPath
         Me.Text = String.Format("AstroNote2   - {0}", dbFileFullPath)
         If Not File.Exists(dbFileFullPath) Then
-            MessageBox.Show(TranslationManager.T("Msg,FileNotFOund") & vbCrLf & dbFileFullPath, "AstroNote2", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show(TranslationManager.T("Msg,FileNotFOund"), "AstroNote2", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             ClearDisplay()
             ClearDates()
         Else

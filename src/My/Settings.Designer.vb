@@ -27,6 +27,18 @@ Namespace My
 #End If
 #End Region
         
+        ' 前の版の設定を引き継ぐ。Mono では、既定値のままの設定が Save で空として書かれるため
+        ' 先にすべての設定に既定値を入れ直す。また Mono には前の版の設定が無い（GetPreviousVersion が無い）
+        Public Shadows Sub Upgrade()
+            For Each p As Global.System.Configuration.SettingsProperty In Properties
+                Me(p.Name) = Me(p.Name)
+            Next
+            Try
+                If GetPreviousVersion("DBFileFullPath") IsNot Nothing Then MyBase.Upgrade()
+            Catch ex As NotImplementedException
+            End Try
+        End Sub
+        
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 
@@ -46,7 +58,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("R:\home\vb6\AstroNote2\astronote2be.accdb")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("AstroNote2.mdb")>  _
         Public Property DBFileFullPath() As String
             Get
                 Return CType(Me("DBFileFullPath"),String)
