@@ -216,6 +216,7 @@ Partial Public Class MainForm
         DispOrderedList = IDOrderedList.OrderByDescending(Function(x) x.DateValue).ThenByDescending(Function(x) x.ID).ToList()
         CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = id)
         UpdateThumbnailStrip(CurrentIndex)
+        UpdateSingleThumbnail(id)
     End Sub
 
     ''' <summary>
@@ -388,7 +389,6 @@ Partial Public Class MainForm
         ExecuteNonQuery($"UPDATE ImageData SET Image{Chr(65 + slot)} = ?, OriginalImage{Chr(65 + slot)} = ?, SelectedImageIndex = ? WHERE ID = ?",
                         "", "", selectedIndex, CurrentID)
         DisplayRecordByID(CurrentID)
-        UpdateSingleThumbnail(CurrentID)
         RefreshThumbFormRecord()
     End Sub
 
@@ -399,7 +399,6 @@ Partial Public Class MainForm
         If GetFieldValue($"Image{Chr(65 + slot)}") = "" Then Exit Sub
         ExecuteNonQuery("UPDATE ImageData SET SelectedImageIndex = ? WHERE ID = ?", slot, CurrentID)
         DisplayRecordByID(CurrentID)
-        UpdateSingleThumbnail(CurrentID)
         RefreshThumbFormRecord()
     End Sub
 
@@ -427,7 +426,6 @@ Partial Public Class MainForm
             End If
         Next
         DisplayRecordByID(CurrentID)
-        UpdateSingleThumbnail(CurrentID)
         RefreshThumbFormRecord()
     End Sub
 

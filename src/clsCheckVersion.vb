@@ -64,7 +64,7 @@ Public Class clsCheckVersion
             For Each ver In versionList
                 If ver.VersionCompare > 0 Then
                     result = "" _
-                        & TranslationHelper.IfEn(ver.uploadDate.ToString("Published on MMM d, yyyy ver "), ver.uploadDate.ToString("yyyy年M月d日公開 ver ")) & ver.VersionStr & vbCrLf _
+                        & TranslationHelper.IfEn(ver.uploadDate.ToString("'Published on' MMM d, yyyy 'ver '"), ver.uploadDate.ToString("yyyy年M月d日公開 ver ")) & ver.VersionStr & vbCrLf _
                         & "------------------------------------" & vbCrLf _
                         & ver.description & vbCrLf _
                         & vbCrLf _
