@@ -90,7 +90,8 @@ Partial Public Class MainForm
                 ClearDisplay()
             Else
                 ' 最新のページを表示
-                DisplayRecordByID(IDOrderedList.OrderByDescending(Function(x) x.DateValue).ThenByDescending(Function(x) x.ID).First().ID)
+                SortDispOrderedList()
+                DisplayRecordByID(DispOrderedList(0).ID)
             End If
             ThumbForm.LoadRecordDataEarly()
         End If
@@ -213,8 +214,7 @@ Partial Public Class MainForm
         CalculateExposureTotals()
 
         ' 並び順リストと下段のサムネイルを表示中のページに合わせる
-        DispOrderedList = IDOrderedList.OrderByDescending(Function(x) x.DateValue).ThenByDescending(Function(x) x.ID).ToList()
-        CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = id)
+        SortDispOrderedList()
         UpdateThumbnailStrip(CurrentIndex)
         UpdateSingleThumbnail(id)
     End Sub
@@ -235,6 +235,12 @@ Partial Public Class MainForm
             End Using
         End Using
     End Function
+
+    ' 表示順（新しい順、同じ日付は ID の大きい順）を作り直し、表示中のページの位置を求める
+    Private Sub SortDispOrderedList()
+        DispOrderedList = IDOrderedList.OrderByDescending(Function(x) x.DateValue).ThenByDescending(Function(x) x.ID).ToList()
+        CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = CurrentID)
+    End Sub
 
     ' ファイルをロックせずに画像を表示する（ファイルが無ければ空にする）
     Private Sub SetImageUnlocked(pic As PictureBox, filePath As String)
@@ -299,8 +305,7 @@ Partial Public Class MainForm
                         values.Values.Concat({CObj(CurrentID)}).ToArray())
 
         LoadIDListOrdered()
-        DispOrderedList = IDOrderedList.OrderByDescending(Function(x) x.DateValue).ThenByDescending(Function(x) x.ID).ToList()
-        CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = CurrentID)
+        SortDispOrderedList()
         UpdateSingleThumbnail(CurrentID)
         RefreshThumbFormRecord()
     End Sub
