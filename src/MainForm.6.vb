@@ -97,9 +97,10 @@ Partial Public Class MainForm
             End Try
         End Sub
 
-        ' Losing focus closes the popup, so a click anywhere else dismisses it.
+        ' Losing focus closes the popup, so a click anywhere else dismisses it. The focus is lost
+        ' again while the popup is being disposed, which must not close it a second time.
         AddHandler cal.LostFocus, Sub(s, ev)
-                                      popupForm.Close()
+                                      If Not popupForm.Disposing Then popupForm.Close()
                                   End Sub
 
         ' The popup's top-left corner is placed at the button's bottom-left corner in screen

@@ -43,6 +43,26 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub CaptureDates_AddFromCalendar_RemoveSelected_AndAreSaved()
+        Dim dbPath = DatabaseWithThreePages()
+        Using form = OpenMainForm(dbPath)
+            For Each day In {#2024-03-01#, #2024-02-28#}
+                form.btnAddDate.PerformClick()
+                Dim calendar = Application.OpenForms.Cast(Of Form)().SelectMany(Function(f) f.Controls.OfType(Of MonthCalendar)()).Single()
+                Raise(calendar, "OnDateSelected", New DateRangeEventArgs(day, day))
+            Next
+            Assert.Equal(2, form.lstDates.Items.Count)
+            Assert.Equal("2", form.txtTotalDays.Text)
+            form.lstDates.SelectedIndex = 1
+            form.btnRemoveSelected.PerformClick()
+            Assert.Equal("1", form.txtTotalDays.Text)
+            form.Close()
+        End Using
+        Assert.Equal("2024-03-01", DatabaseFile.Scalar(dbPath, "SELECT CaptureDates FROM ImageData WHERE ID = 2"))
+        Assert.Equal(1L, DatabaseFile.Scalar(dbPath, "SELECT TotalNights FROM ImageData WHERE ID = 2"))
+    End Sub
+
+    <Fact>
     Public Sub ExposureTotals_CountBlankOrTextAsZero()
         Using form = OpenMainForm(DatabaseWithThreePages())
             form.txtExposure1.Text = "120"
