@@ -267,8 +267,8 @@ Partial Public Class MainForm
         Dim values As New Dictionary(Of String, Object) From {
             {"Title", txtTarget.Text},
             {"Location", cboLocation.Text},
-            {"ObjectType", TranslationManager.TReverse(cboKind.Text)},
-            {"Constellation", TranslationManager.TReverse(cboConstellation.Text)},
+            {"ObjectType", If(cboKind.Text = "", "", TranslationManager.TReverse(cboKind.Text))},
+            {"Constellation", If(cboConstellation.Text = "", "", TranslationManager.TReverse(cboConstellation.Text))},
             {"Tags", txtTag.Text},
             {"Memo", rtxMemo.Text},
             {"Processing", txtProcess.Text},

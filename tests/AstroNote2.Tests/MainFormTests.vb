@@ -34,6 +34,7 @@ Public Class MainFormTests
         Using form = OpenMainForm(dbPath)
             Assert.Equal("M31 edited", form.txtTarget.Text)
             Assert.Equal("銀河", form.cboKind.Text)
+            Assert.Equal("", form.cboConstellation.Text)
             Assert.Equal("Ha", form.cboFilterB2.Text)
             Assert.Equal("12", form.txtCountB2.Text)
             Assert.True(form.togBinningB2.Checked)
