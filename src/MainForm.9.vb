@@ -63,7 +63,7 @@ Partial Public Class MainForm
         ApplyLocalization()
         lblVersion.Text = "ver " & MySystem.VersionStr
 
-        dbFileFullPath = My.Settings.DBFileFullPath
+        dbFileFullPath = Path.GetFullPath(My.Settings.DBFileFullPath)
         Me.Text = String.Format("AstroNote2   - {0}", dbFileFullPath)
         If Not File.Exists(dbFileFullPath) Then
             MessageBox.Show(TranslationManager.T("Msg,FileNotFOund"), "AstroNote2", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -439,9 +439,9 @@ Partial Public Class MainForm
         If CurrentID <> 0 Then DisplayRecordByID(CurrentID)
     End Sub
 
-    ' 元画像のファイル名のダブルクリックで元画像を表示
+    ' 元画像のファイル名のダブルクリックで、選択中の画像の元画像を表示
     Private Sub lblOriginalFilename_DoubleClick(sender As Object, e As EventArgs) Handles lblOriginalFilename.DoubleClick
-        ViewImage(lblOriginalFilename.Text)
+        ViewImage(GetFieldValue($"OriginalImage{Chr(65 + SafeInt(GetFieldValue("SelectedImageIndex")))}"))
     End Sub
 
     ' ★のクリックでお気に入り度を設定（— は 0）

@@ -55,7 +55,10 @@ Public Class ImageTests
     <Fact>
     Public Sub VariationClick_SelectsMainImage_AndItsMenuDeletesTheSlot()
         Dim dbPath = DatabaseWithThreePages()
-        Using form = OpenMainForm(dbPath)
+        ' 既定の設定のように、データベースを起動フォルダからの相対パスで開く
+        Dim startFolder = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Path.GetDirectoryName(dbPath)
+        Using form = OpenMainForm(Path.GetFileName(dbPath))
             Raise(form.picVariationA, "OnDragDrop", DropOf(MakeJpeg(400, 300)))
             Raise(form.picVariationB, "OnDragDrop", DropOf(MakeJpeg(300, 400)))
             Raise(form.picVariationA, "OnClick")
@@ -75,6 +78,7 @@ Public Class ImageTests
             Assert.Null(form.picVariationA.Image)
             Assert.Equal(300, form.picMain.Image.Width)
         End Using
+        Environment.CurrentDirectory = startFolder
     End Sub
 
     <Fact>
@@ -101,12 +105,15 @@ Public Class ImageTests
         Dim original = MakeJpeg(640, 480)
         Using form = OpenMainForm(dbPath)
             Raise(form.picVariationA, "OnDragDrop", DropOf(original))
-            Raise(form.lblOriginalFilename, "OnDoubleClick")
-            Assert.Equal(640, form.picMain.Image.Width)
-
-            File.Delete(original)
-            form.lblOriginalFilename.Text = original
             Using answers As New MessageBoxAnswerer(DialogResult.OK)
+                ' 二度目も元画像を表示する
+                For i = 1 To 2
+                    form.picMain.Image = Nothing
+                    Raise(form.lblOriginalFilename, "OnDoubleClick")
+                    Assert.Equal(640, form.picMain.Image.Width)
+                Next
+
+                File.Delete(original)
                 Raise(form.lblOriginalFilename, "OnDoubleClick")
                 Assert.Equal({"画像ファイルが見つかりません。"}, answers.Messages)
             End Using
