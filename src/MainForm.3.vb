@@ -225,9 +225,9 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Any table named 撮影データ triggers ConvertDBNameJa2En on the file. A missing ImageData table
-    ''' only shows a warning, and every error is shown and swallowed, so the caller always goes on.
+    ''' or an error is shown, and then False tells the caller that the file can't be used.
     ''' </summary>
-    Public Sub UpdateDatabaseJapaneseToEnglish(ByVal databaseFileName As Object)
+    Public Function UpdateDatabaseJapaneseToEnglish(ByVal databaseFileName As Object) As Boolean
         ' Access データベースに接続
         Try
             Dim db As DAO.Database
@@ -264,6 +264,7 @@ Partial Public Class MainForm
                     MessageBoxButtons.OK,
                     MessageBoxIcon.Warning
                 )
+                Return False
             End If
         Catch ex As Exception
             MessageBox.Show(
@@ -272,10 +273,11 @@ Partial Public Class MainForm
                 MessageBoxButtons.OK,
                 MessageBoxIcon.Error
             )
-            Exit Sub
+            Return False
         End Try
 
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' TelescopeB serves as the marker. If it exists, nothing is added, even if other System B
@@ -458,7 +460,7 @@ Partial Public Class MainForm
             If dlg.ShowDialog() = DialogResult.OK Then
                 Dim selectedDbPath As String = dlg.FileName
                 ' The path is passed as an Object and converted back with CStr inside.
-                UpdateDatabaseJapaneseToEnglish(selectedDbPath)
+                If Not UpdateDatabaseJapaneseToEnglish(selectedDbPath) Then Exit Sub
                 ' システムB用フィールドの追加
                 CheckAndAddSystemBFields(selectedDbPath)
                 ' データベースパスを更新

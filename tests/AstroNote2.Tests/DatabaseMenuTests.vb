@@ -55,6 +55,37 @@ Public Class DatabaseMenuTests
     End Sub
 
     <Fact>
+    Public Sub OpenDatabase_RefusesAFileThatIsNotAnAstroNoteDatabase_AndKeepsTheCurrentOne()
+        Dim dbPath = DatabaseWithThreePages()
+        Dim folder = Path.GetDirectoryName(dbPath)
+        Dim textFile = Path.Combine(folder, "Text.mdb")
+        File.WriteAllText(textFile, "not a database")
+        Dim otherDb = Path.Combine(folder, "Other.mdb")
+        DatabaseSetup.Execute(otherDb, "CREATE TABLE Other (ID INT)")
+        OnOwnThread(Sub()
+                        Using form = OpenMainForm(dbPath)
+                            For Each chosen In {(textFile, "データベースの確認中にエラーが発生しました。"),
+                                                (otherDb, "このファイルには「ImageData」テーブルが見つかりません。")}
+                                ' ファイル選択でファイル名を打ち込んで「開く」
+                                Using New ModalHandler("DialogForm", Sub(f)
+                                                                         Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                                                         Dim dialog = f.GetType().GetField("owner", Hidden).GetValue(f)
+                                                                         DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = chosen.Item1
+                                                                         DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
+                                                                     End Sub)
+                                    Using answers As New MessageBoxAnswerer(DialogResult.OK)
+                                        form.OpenDataBaseToolStripMenuItem.PerformClick()
+                                        Assert.StartsWith(chosen.Item2, Assert.Single(answers.Messages))
+                                    End Using
+                                End Using
+                                Assert.Equal(dbPath, AstroNote2.My.MySettings.Default.DBFileFullPath)
+                                Assert.True(form.Visible)
+                            Next
+                        End Using
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RenumberIDs_FollowsCaptureDates_AndRenamesImages()
         Dim dbPath = DatabaseWithThreePages()
         Dim imgFolder = Path.Combine(Path.GetDirectoryName(dbPath), "img")

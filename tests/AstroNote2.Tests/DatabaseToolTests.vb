@@ -41,9 +41,21 @@ Public Class DatabaseToolTests
     End Sub
 
     <Fact>
-    Public Sub ImportForm_ReadsOldXmlDatabase()
+    Public Sub ImportForm_ShowsItsError_ThenReadsOldXmlDatabase()
         Dim dbPath = NewDatabase()
         Dim folder = Path.GetDirectoryName(dbPath)
+        ' 撮影データ テーブルの無い組
+        Dim wrong As New DataSet("AstroNoteDB")
+        wrong.Tables.Add("Other").Columns.Add("ID", GetType(Integer))
+        wrong.WriteXmlSchema(Path.Combine(folder, "AstroNoteDBSchema.xml"))
+        wrong.WriteXml(Path.Combine(folder, "AstroNoteDB.xml"))
+        Dim form As New AstroNote2.ImportForm()
+        form.MDBFileFullPath = dbPath
+        form.Show()
+        form.btnStart.PerformClick()
+        Assert.Equal("インポートエラー 撮影データテーブルが見つかりません", form.lblInformation.Text)
+        Assert.True(form.btnStart.Enabled)
+
         ' 旧形式（撮影データ テーブル）の XML とスキーマを作る
         Dim ds As New DataSet("AstroNoteDB")
         Dim t = ds.Tables.Add("撮影データ")
@@ -57,9 +69,7 @@ Public Class DatabaseToolTests
         ds.WriteXmlSchema(Path.Combine(folder, "AstroNoteDBSchema.xml"))
         ds.WriteXml(Path.Combine(folder, "AstroNoteDB.xml"))
 
-        Using form As New AstroNote2.ImportForm()
-            form.MDBFileFullPath = dbPath
-            form.Show()
+        Using form
             Using answers As New MessageBoxAnswerer(DialogResult.OK)
                 form.btnStart.PerformClick()
                 Assert.Equal({"インポートが完了しました"}, answers.Messages)
