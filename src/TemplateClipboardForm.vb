@@ -8,7 +8,10 @@ Public Class TemplateClipboardForm
     Private templates As List(Of String)
     Private selectedIndex As Integer
 
-    ' 初回起動時のテンプレート。{列名} は ImageData の列の値に置き換わる
+    ' テンプレートの枠の数
+    Private Const TemplateCount As Integer = 10
+
+    ' 初回起動時のテンプレート1。{列名} は ImageData の列の値に置き換わる
     Private Const DefaultTemplate As String = "{Title}" & vbCrLf & "{CaptureDate} {StartTime}" & vbCrLf & "{Location}" & vbCrLf & "{Telescope} / {Camera}" & vbCrLf & "{Mount} / {Guiding}"
 
     Private Sub TemplateClipboardForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -23,7 +26,7 @@ Public Class TemplateClipboardForm
     End Sub
 
     ''' <summary>
-    ''' 保存されているテンプレートを読み込む（未保存なら既定のテンプレート1つ）
+    ''' 保存されているテンプレートを読み込む（未保存なら既定のテンプレート1と空の枠）
     ''' </summary>
     Private Sub LoadTemplates()
         If templates IsNot Nothing Then Return
@@ -35,6 +38,9 @@ Public Class TemplateClipboardForm
         If templates Is Nothing OrElse templates.Count = 0 Then
             templates = New List(Of String) From {DefaultTemplate}
         End If
+        While templates.Count < TemplateCount
+            templates.Add("")
+        End While
 
         selectedIndex = CInt(GetSetting("AstroNote2", "Config", "ClipboardTemplateIndex", "0"))
         If selectedIndex < 0 OrElse selectedIndex >= templates.Count Then selectedIndex = 0

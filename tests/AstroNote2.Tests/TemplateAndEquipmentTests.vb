@@ -4,21 +4,36 @@
 Public Class TemplateAndEquipmentTests
 
     <Fact>
-    Public Sub Template_CopiesCurrentPage_IsKept_AndTheContextMenuCopiesIt()
+    Public Sub Template_SlotsCopyCurrentPage_AreKept_AndTheContextMenuCopiesTheSelectedOne()
         Dim dbPath = DatabaseWithThreePages()
         Using form = OpenMainForm(dbPath)
             form.CopyInfoToClipboardToolStripMenuItem.PerformClick()
             Dim templateForm = Application.OpenForms.OfType(Of AstroNote2.TemplateClipboardForm)().Single()
+            Assert.Equal(10, templateForm.lstTemplates.Items.Count)
             templateForm.txtTemplate.Text = "{Title} / {Telescope} / {Unknown}"
+            templateForm.lstTemplates.SelectedIndex = 1
+            ' 空の枠からは作れない
+            templateForm.txtTemplate.Text = ""
+            Using answers As New MessageBoxAnswerer(DialogResult.OK)
+                templateForm.btnCopy.PerformClick()
+                Assert.Equal({"テンプレートの生成に失敗しました。"}, answers.Messages)
+            End Using
+            templateForm.txtTemplate.Text = "2: {Title}"
             templateForm.btnCopy.PerformClick()
-            Assert.Equal("Newest M31 / FSQ106 / {Unknown}", Clipboard.GetText())
+            Assert.Equal("2: Newest M31", Clipboard.GetText())
             templateForm.Close()
         End Using
         Clipboard.SetText("-")
         Using form = OpenMainForm(dbPath)
             form.btnPrevious.PerformClick()
             form.CopyShootingDataToolStripMenuItem.PerformClick()
+            Assert.Equal("2: Middle M42", Clipboard.GetText())
+            form.CopyInfoToClipboardToolStripMenuItem.PerformClick()
+            Dim templateForm = Application.OpenForms.OfType(Of AstroNote2.TemplateClipboardForm)().Single()
+            templateForm.lstTemplates.SelectedIndex = 0
+            templateForm.btnCopy.PerformClick()
             Assert.Equal("Middle M42 /  / {Unknown}", Clipboard.GetText())
+            templateForm.Close()
         End Using
     End Sub
 
