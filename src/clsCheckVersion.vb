@@ -112,7 +112,7 @@ Public Class clsCheckVersion
         Dim msiUrl As String = latest.msiUrl
         If Not UrlExists(msiUrl) Then Return False
 
-        Dim saveDir As String = KnownFolders.GetDownloadsPath
+        Dim saveDir As String = MySystem.DownloadsPath
         Dim savePath As String = Path.Combine(saveDir, latest.setupFileName)
 
         Try

@@ -89,7 +89,7 @@ Public Class frmAdmin
     Private Sub MakeAstroNoteZip()
         Dim sourceFile As String = $"C:\Users\developer\source\repos\AstroNote2\AstroNote2\bin\{If(DebugBuild, "Debug", "Release")}\AstroNote2.exe"
         Dim tempDir As String = Path.Combine(Path.GetTempPath(), "AstroNote2Temp")
-        Dim zipPath As String = Path.Combine(KnownFolders.GetDownloadsPath(), "AstroNote2-update.zip")
+        Dim zipPath As String = Path.Combine(MySystem.DownloadsPath, "AstroNote2-update.zip")
         Try
             ' Clearing the temp folder first makes sure the zip holds only the exe.
             If Directory.Exists(tempDir) Then Directory.Delete(tempDir, True)

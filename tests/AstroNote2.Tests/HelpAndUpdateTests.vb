@@ -63,9 +63,17 @@ Public Class HelpAndUpdateTests
             Assert.True(check.IsExistLatestVersion())
             Using dlg As New AstroNote2.dlgUpdateInfo()
                 dlg.Init(check)
-                Assert.Equal("AstroNote2の新しいバージョン(ver 2.2.00)が公開されました。", dlg.Label1.Text)
+                Assert.Equal($"AstroNote2の新しいバージョン(ver 2.2.00)が公開されました。{vbCrLf}ダウンロードしてインストールしますか？", dlg.Label1.Text)
                 Assert.Contains("更新確認の動作確認用の版です。", dlg.TextBox1.Text)
             End Using
+            ' はい: インストーラをダウンロードフォルダに落とし、msiexec の無いここでは起動に失敗したと告げる
+            Dim installer = Path.Combine(AstroNote2.MySystem.DownloadsPath, "AstroNote2-installer_2.2.00.msi")
+            File.Delete(installer)
+            Using answers As New MessageBoxAnswerer(DialogResult.OK)
+                Assert.False(check.DownloadAndRunMsiIfExists())
+                Assert.StartsWith("MSI のダウンロードまたは実行に失敗しました。", Assert.Single(answers.Messages))
+            End Using
+            Assert.Equal(File.ReadAllBytes(Path.Combine(siteFolder, "AstroNote2", "AstroNote2-installer_2.2.00.msi")), File.ReadAllBytes(installer))
         Finally
             listener.Stop()
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:9")
