@@ -445,8 +445,8 @@ Partial Public Class MainForm
             mdtDate_ValueChanged(Me, Nothing)
             DisplayRecordByID(CurrentID)
 
-            ' GetCurrentRecord rereads the row so ThumbForm receives the slot just written.
-            ThumbForm?.UpdateRecord(GetCurrentRecord())
+            ' The search window rereads the rows so it receives the slot just written.
+            RefreshThumbFormRecord()
 
         End If
 

@@ -69,7 +69,7 @@ Partial Public Class MainForm
 
         ' ThumbForm 側も更新（必要なら）
         If ThumbForm IsNot Nothing Then
-            ThumbForm.UpdateRecord(GetCurrentRecord())
+            RefreshThumbFormRecord()
         End If
         ' latestFile を更新
         My.Settings.latestFile = imagePath

@@ -870,6 +870,7 @@ Public Class Thumbnail
                 tooltip.SetToolTip(pnl, updated.TargetName)
             End If
         Next
+        LoadFirstVisibleThumbnails(FlowPanel.Controls.Count)
     End Sub
     ''' <summary>
     ''' Tag holds the level set in Load. Disabled stars in SQL mode receive no clicks.

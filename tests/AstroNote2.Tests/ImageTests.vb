@@ -59,6 +59,7 @@ Public Class ImageTests
         Dim startFolder = Environment.CurrentDirectory
         Environment.CurrentDirectory = Path.GetDirectoryName(dbPath)
         Using form = OpenMainForm(Path.GetFileName(dbPath))
+            form.btnSearch.PerformClick()
             Raise(form.picVariationA, "OnDragDrop", DropOf(MakeJpeg(400, 300)))
             Raise(form.picVariationB, "OnDragDrop", DropOf(MakeJpeg(300, 400)))
             Raise(form.picVariationA, "OnClick")
@@ -77,6 +78,12 @@ Public Class ImageTests
             Assert.Equal(1L, DatabaseFile.Scalar(dbPath, "SELECT SelectedImageIndex FROM ImageData WHERE ID = 2"))
             Assert.Null(form.picVariationA.Image)
             Assert.Equal(300, form.picMain.Image.Width)
+            ' 検索ウィンドウのこのページのサムネイルも B になる
+            Dim found = form.ThumbForm.FlowPanel.Controls.Cast(Of Control)().First(Function(p) DirectCast(p.Tag, AstroNote2.RecordInfo).ID = 2)
+            Dim shown = DirectCast(found.Controls.OfType(Of PictureBox)().Single().Image, Bitmap)
+            Using thumbB As New Bitmap(ImgPath(dbPath, "Thumb", "00002B.jpg"))
+                Assert.Equal(thumbB.GetPixel(2, 60), shown.GetPixel(2, 60))
+            End Using
         End Using
         Environment.CurrentDirectory = startFolder
     End Sub
