@@ -437,10 +437,6 @@ Partial Public Class MainForm
 
             LoadIDListOrdered()
 
-            If ThumbForm IsNot Nothing AndAlso Not ThumbForm.IsDisposed Then
-                ThumbForm.LoadRecordDataEarly()
-            End If
-
             ' The handler is called with Nothing as its event args, so it must not read e.
             mdtDate_ValueChanged(Me, Nothing)
             DisplayRecordByID(CurrentID)
