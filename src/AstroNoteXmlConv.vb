@@ -8,12 +8,12 @@ Module AstroNoteXmlConv
             Return
         End If
 
-        ConvertTSV(xmlPath)
+        If Not ConvertTSV(xmlPath) Then Return
         ImportFromTSV(xmlPath)
         File.Delete(Path.ChangeExtension(xmlPath, ".tsv"))
     End Sub
 
-    Sub ConvertTSV(xmlPath As String)
+    Function ConvertTSV(xmlPath As String) As Boolean
         Dim tsvPath As String = Path.ChangeExtension(xmlPath, ".tsv")
         Dim ds As New DataSet()
         ds.ReadXml(xmlPath)
@@ -21,7 +21,7 @@ Module AstroNoteXmlConv
         ' テーブル「撮影データ」を取得
         If Not ds.Tables.Contains("撮影データ") Then
             Console.WriteLine("撮影データテーブルが見つかりません。")
-            Exit Sub
+            Return False
         End If
 
         Dim dt As DataTable = ds.Tables("撮影データ")
@@ -38,7 +38,8 @@ Module AstroNoteXmlConv
         End Using
 
         Console.WriteLine("TSV出力完了: " & tsvPath)
-    End Sub
+        Return True
+    End Function
     Private Function SanitizeTab(value As String) As String
         If value Is Nothing Then Return ""
         Return value.Replace(vbTab, " ").Replace(vbCrLf, " ").Replace(vbLf, " ").Replace(vbCr, " ")
@@ -57,69 +58,78 @@ Module AstroNoteXmlConv
             End Using
         End Using
 
-        Dim db As DAO.Database = (New DAO.DBEngine()).OpenDatabase(My.Settings.DBFileFullPath)
-        db.Execute("DELETE * FROM 撮影データ")
-        Dim rs2 As New DaoRecord(db.OpenRecordset("撮影データ"))
+        Dim dbEngine As New DAO.DBEngine()
+        Dim db As DAO.Database = dbEngine.OpenDatabase(My.Settings.DBFileFullPath)
+        ' The delete and the rows are one transaction: a row that fails leaves the table as it was.
+        dbEngine.BeginTrans()
+        Try
+            db.Execute("DELETE * FROM 撮影データ")
+            Dim rs2 As New DaoRecord(db.OpenRecordset("撮影データ"))
 
-        Dim headers As String() = lines(0).Split(vbTab)
-        For i As Integer = 1 To lines.Length - 1
-            Dim fields As String() = lines(i).Split(vbTab)
-            Dim record As New Dictionary(Of String, String)
-            For j = 0 To Math.Min(headers.Length - 1, fields.Length - 1)
-                record(headers(j)) = fields(j)
+            Dim headers As String() = lines(0).Split(vbTab)
+            For i As Integer = 1 To lines.Length - 1
+                Dim fields As String() = lines(i).Split(vbTab)
+                Dim record As New Dictionary(Of String, String)
+                For j = 0 To Math.Min(headers.Length - 1, fields.Length - 1)
+                    record(headers(j)) = fields(j)
+                Next
+
+                Dim val As Integer
+                Dim dateVal = Nothing
+                rs2.AddNew()
+                rs2("ID") = record("ID")
+                rs2("年月日") = DateTime.Parse(record("年月日"))
+                rs2("撮影地") = record("撮影地")
+                rs2("対象天体") = record("対象天体")
+                rs2("メモ") = record("メモ")
+                rs2("光学系") = record("光学系")
+                rs2("カメラ") = record("カメラ")
+                rs2("ガイド") = record("ガイドと架台")
+                rs2("マウント") = record("ガイドと架台")
+                Try
+                    If DateTime.TryParse(record("撮影開始時刻"), dateVal) Then
+                        rs2("撮影開始時刻") = dateVal
+                    End If
+                Catch ex As Exception
+                End Try
+                If Integer.TryParse(record("冷却温度"), val) Then
+                    rs2("冷却温度") = val
+                End If
+                rs2("処理他") = record("フィルター")
+                For i2 = 1 To 6
+                    rs2($"フィルター{i2}") = record($"フィルター{i2}")
+                    Dim val2 As Single
+                    If Single.TryParse(record($"露出時間{i2}"), val2) Then
+                        rs2($"露出秒数{i2}") = val2
+                    End If
+                    If Integer.TryParse(record($"コマ数{i2}"), val) Then
+                        rs2($"コマ数{i2}") = val
+                    End If
+                    Dim vali As Byte
+                    If Byte.TryParse(record($"ビニング{i2}"), vali) Then
+                        rs2($"ビニング{i2}") = vali
+                    End If
+                Next
+                rs2($"画像A") = $"{CInt(rs2("ID")).ToString("00000")}.jpg"
+                rs2($"元画像A") = record($"元画像")
+                rs2("選択画像インデックス") = 0
+                Dim valb As Byte
+                If Byte.TryParse(record($"お気に入り"), valb) Then
+                    rs2("お気に入り") = valb
+                End If
+                rs2.Update()
             Next
-
-            Dim val As Integer
-            Dim dateVal = Nothing
-            rs2.AddNew()
-            rs2("ID") = record("ID")
-            rs2("年月日") = DateTime.Parse(record("年月日"))
-            rs2("撮影地") = record("撮影地")
-            rs2("対象天体") = record("対象天体")
-            rs2("メモ") = record("メモ")
-            rs2("光学系") = record("光学系")
-            rs2("カメラ") = record("カメラ")
-            rs2("ガイド") = record("ガイドと架台")
-            rs2("マウント") = record("ガイドと架台")
-            Try
-                If DateTime.TryParse(record("撮影開始時刻"), dateVal) Then
-                    rs2("撮影開始時刻") = dateVal
-                End If
-            Catch ex As Exception
-            End Try
-            If Integer.TryParse(record("冷却温度"), val) Then
-                rs2("冷却温度") = val
+            rs2.Close()
+            dbEngine.CommitTrans()
+        Catch
+            dbEngine.Rollback()
+            Throw
+        Finally
+            If db IsNot Nothing Then
+                db.Close()
+                db = Nothing
             End If
-            rs2("処理他") = record("フィルター")
-            For i2 = 1 To 6
-                rs2($"フィルター{i2}") = record($"フィルター{i2}")
-                Dim val2 As Single
-                If Single.TryParse(record($"露出時間{i2}"), val2) Then
-                    rs2($"露出秒数{i2}") = val2
-                End If
-                If Integer.TryParse(record($"コマ数{i2}"), val) Then
-                    rs2($"コマ数{i2}") = val
-                End If
-                Dim vali As Byte
-                If Byte.TryParse(record($"ビニング{i2}"), vali) Then
-                    rs2($"ビニング{i2}") = vali
-                End If
-            Next
-            rs2($"画像A") = $"{CInt(rs2("ID")).ToString("00000")}.jpg"
-            rs2($"元画像A") = record($"元画像")
-            rs2("選択画像インデックス") = 0
-            Dim valb As Byte
-            If Byte.TryParse(record($"お気に入り"), valb) Then
-                rs2("お気に入り") = valb
-            End If
-            rs2.Update()
-        Next
-        rs2.Close()
-
-        If db IsNot Nothing Then
-            db.Close()
-            db = Nothing
-        End If
+        End Try
     End Sub
 
 End Module

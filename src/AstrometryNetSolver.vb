@@ -73,7 +73,8 @@ Public Class AstrometryNetSolver
         Dim jsonData As String = $"{{""apikey"":""{apiKey}""}}"
 
         Using client As New HttpClient()
-            Dim content As New StringContent(jsonData, Encoding.UTF8, "application/json")
+            ' The service reads the JSON from the form field "request-json".
+            Dim content As New FormUrlEncodedContent({New KeyValuePair(Of String, String)("request-json", jsonData)})
             ' HTTP error statuses do not throw here; only the body's "status" field decides
             ' success.
             Dim response = client.PostAsync(url, content).Result
@@ -159,8 +160,8 @@ Public Class AstrometryNetSolver
     End Function
 
     ''' <summary>
-    ''' Polls the submission every 3 s until a job appears or timeoutSec passes. The default of 300
-    ''' s allows about 100 requests.
+    ''' Polls the submission every 3 s until a job appears, then the job until it has ended, or until
+    ''' timeoutSec passes. The default of 300 s allows about 100 requests.
     ''' </summary>
     Public Function WaitForSolveResult(subId As String, Optional timeoutSec As Integer = 300) As PlateSolveResult
         Dim result As New PlateSolveResult()
@@ -193,6 +194,19 @@ Public Class AstrometryNetSolver
 
         ' タイムアウトし、Job IDが見つからなかった場合
         If String.IsNullOrEmpty(jobId) Then
+            result.Success = False
+            result.ErrorMessage = "タイムアウトまたはJob ID取得失敗"
+            Return result
+        End If
+
+        ' The job keeps the status "solving" until it ends in "success" or "failure", within the
+        ' same timeout.
+        Dim jobStatus As String = ""
+        While jobStatus <> "success" AndAlso jobStatus <> "failure" AndAlso (DateTime.Now - startTime).TotalSeconds < timeoutSec
+            jobStatus = JsonConvert.DeserializeObject(Of Dictionary(Of String, Object))(GetJson($"{baseUrl}jobs/{jobId}"))("status").ToString()
+            If jobStatus <> "success" AndAlso jobStatus <> "failure" Then Thread.Sleep(3000)
+        End While
+        If jobStatus <> "success" Then
             result.Success = False
             result.ErrorMessage = "タイムアウトまたはJob ID取得失敗"
             Return result

@@ -7,7 +7,7 @@ Imports System.IO
 ''' </summary>
 Public Class DaoRecord
 	Implements IDisposable
-	Private ReadOnly _rs As Recordset
+	Private _rs As Recordset
 
 	Public Sub New(rs As Recordset)
 		_rs = rs
@@ -34,8 +34,9 @@ Public Class DaoRecord
 	End Function
 
 	Public Function GetInteger(fieldName As String) As Integer
-		' A Nothing value converts to 0.
-		Return Convert.ToInt32(_rs.Fields(fieldName).Value)
+		' A Nothing or Null value converts to 0.
+		Dim value As Object = _rs.Fields(fieldName).Value
+		Return If(IsDBNull(value), 0, Convert.ToInt32(value))
 
 	End Function
 
@@ -84,10 +85,11 @@ Public Class DaoRecord
 	End Sub
 
 	''' <summary>
-	''' Writes to whichever record is current, so position the cursor first, e.g. with
+	''' Edits and writes whichever record is current, so position the cursor first, e.g. with
 	''' FirstOrDefault.
 	''' </summary>
 	Public Sub Update(values As Dictionary(Of String, Object))
+		_rs.Edit()
 		For Each kvp In values
 			_rs.Fields(kvp.Key).Value = kvp.Value
 		Next
@@ -187,7 +189,7 @@ Public Class DaoRecord
 	End Sub
 
 	Private Function QuoteCsv(text As String) As String
-		If text Is Nothing Then Return """"""""
+		If text Is Nothing Then Return """"""
 		' Quotes a field only when needed and doubles inner quotes: a"b becomes "a""b".
 		If text.Contains(",") OrElse text.Contains("""") OrElse text.Contains(vbCr) OrElse text.Contains(vbLf) Then
 			Return $"""{text.Replace("""", """""")}"""
@@ -213,7 +215,7 @@ Public Class DaoRecord
 	Public Sub Close()
 		If _rs IsNot Nothing Then
 			_rs.Close()
-
+			_rs = Nothing
 		End If
 
 	End Sub

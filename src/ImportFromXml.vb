@@ -14,6 +14,8 @@ Public Class ImportFromXml
 
 
     Public Sub DoImport()
+        Dim dbEngine As DAO.DBEngine = Nothing
+        Dim oDb As DAO.Database = Nothing
         Try
             Dim xsdPath As String = Path.Combine(mdbFolderPath, "AstroNoteDBSchema.xml")
             Dim xmlPath As String = Path.Combine(mdbFolderPath, "AstroNoteDB.xml")
@@ -27,8 +29,10 @@ Public Class ImportFromXml
             Dim t As DataTable = ds.Tables("撮影データ")
 
             '*** .mdb への接続方法
-            Dim dbEngine As DAO.DBEngine = New DAO.DBEngine()
-            Dim oDb As DAO.Database = dbEngine.OpenDatabase(dbFileFullPath)
+            dbEngine = New DAO.DBEngine()
+            oDb = dbEngine.OpenDatabase(dbFileFullPath)
+            ' The delete and the rows are one transaction: a failed row leaves the table as it was.
+            dbEngine.BeginTrans()
 
             ' 元データの追記先テーブルを開く
             Dim rs As DAO.Recordset = oDb.OpenRecordset("ImageData", DAO.RecordsetTypeEnum.dbOpenDynaset)
@@ -115,11 +119,13 @@ Public Class ImportFromXml
                 End With
                 rs.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
             Next
+            dbEngine.CommitTrans()
 
             rs.Close()
             oDb.Close()
 
         Catch ex As Exception
+            If oDb IsNot Nothing Then dbEngine.Rollback() : oDb.Close()
             RaiseEvent ImportError(ex)
             Return
         End Try

@@ -131,7 +131,7 @@ Public Class frmAdmin
 
 
         LogWrite($"{Path.GetFileName(SetupFileName())}アップロード...")
-        UploadFile(ftpDir & Path.GetFileName(SetupFileName), SetupFileName, user, password, True)
+        If Not UploadFile(ftpDir & Path.GetFileName(SetupFileName), SetupFileName, user, password, True) Then Cursor = Cursors.Default : Exit Sub
         LogWriteLine("OK.")
 
 
@@ -142,17 +142,17 @@ Public Class frmAdmin
             LogWriteLine("OK.")
         End If
         LogWrite($"{Path.GetFileName(NewSetupFileName)}アップロード...")
-        UploadFile(ftpDir & Path.GetFileName(NewSetupFileName), NewSetupFileName, user, password, True)
+        If Not UploadFile(ftpDir & Path.GetFileName(NewSetupFileName), NewSetupFileName, user, password, True) Then Cursor = Cursors.Default : Exit Sub
         LogWriteLine("OK.")
 
 
         If chkNoPublic.Checked = False Then
             LogWrite("history.txtアップロード...")
-            UploadFile(ftpDir & "history.txt", historyPathJa, user, password, False)
+            If Not UploadFile(ftpDir & "history.txt", historyPathJa, user, password, False) Then Cursor = Cursors.Default : Exit Sub
             LogWriteLine("OK.")
 
             LogWrite("history_en.txtアップロード...")
-            UploadFile(ftpDir & "history_en.txt", historyPathEn, user, password, False)
+            If Not UploadFile(ftpDir & "history_en.txt", historyPathEn, user, password, False) Then Cursor = Cursors.Default : Exit Sub
             LogWriteLine("OK.")
         End If
 
@@ -174,19 +174,23 @@ Public Class frmAdmin
         LogWriteLine("")
     End Sub
 
-    Private Sub UploadFile(ftpUrl As String, localFilePath As String,
-                       username As String, password As String, useBinary As Boolean)
+    ''' <summary>
+    ''' False after a failed read or transfer, which the caller takes as the end of the upload.
+    ''' </summary>
+    Private Function UploadFile(ftpUrl As String, localFilePath As String,
+                       username As String, password As String, useBinary As Boolean) As Boolean
 
         Dim request As Net.FtpWebRequest = Net.WebRequest.Create(ftpUrl)
         request.Method = Net.WebRequestMethods.Ftp.UploadFile
         request.Credentials = New Net.NetworkCredential(username, password)
         request.UseBinary = useBinary
-
-        ' ファイルを読み込んで送信
-        Dim fileBytes As Byte() = IO.File.ReadAllBytes(localFilePath)
-        request.ContentLength = fileBytes.Length
+        request.EnableSsl = True
 
         Try
+            ' ファイルを読み込んで送信
+            Dim fileBytes As Byte() = IO.File.ReadAllBytes(localFilePath)
+            request.ContentLength = fileBytes.Length
+
             ' 書き込み
             Using requestStream As IO.Stream = request.GetRequestStream
                 requestStream.Write(fileBytes, 0, fileBytes.Length)
@@ -197,10 +201,11 @@ Public Class frmAdmin
             End Using
 
         Catch ex As Exception
-            ' Only a message box is shown. The caller still logs "OK." after a failed transfer.
             MsgBox("FTP転送失敗")
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.Close()

@@ -9,9 +9,34 @@ Namespace Global.DAO
     <ComVisible(True), ProgId("DAO.DBEngine.36")>
     Public Class DBEngine
 
+        Private ReadOnly _databases As New List(Of Database)
+
         Public Function OpenDatabase(name As String) As Database
-            Return New Database(AccessSql.Open(name))
+            Dim db As New Database(AccessSql.Open(name))
+            _databases.Add(db)
+            Return db
         End Function
+
+        ''' <summary>A transaction covers every open database of this engine, as in DAO's default workspace.</summary>
+        Public Sub BeginTrans()
+            RunOnOpenDatabases("BEGIN")
+        End Sub
+
+        Public Sub CommitTrans()
+            RunOnOpenDatabases("COMMIT")
+        End Sub
+
+        Public Sub Rollback()
+            RunOnOpenDatabases("ROLLBACK")
+        End Sub
+
+        Private Sub RunOnOpenDatabases(sql As String)
+            For Each db In _databases.Where(Function(d) d.Conn.State = ConnectionState.Open)
+                Using cmd As New SqliteCommand(sql, db.Conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Sub
 
     End Class
 
