@@ -25,6 +25,9 @@ Public Class CreateThumbnail
 
         If Not Directory.Exists(imgDir) Then
             lblInformation.Text = "imgフォルダがみつかりません。"
+            btnStart.Enabled = True
+            ProgressBar1.Visible = False
+            lblProgress.Visible = False
             Return
         End If
 

@@ -76,6 +76,7 @@ Public Module ImageHelper
                 Dim info = TryCast(panel.Tag, RecordInfo)
                 If info IsNot Nothing AndAlso info.ID = id Then
                     flowPanel.Controls.RemoveAt(i)
+                    panel.Dispose()
                 End If
             End If
         Next

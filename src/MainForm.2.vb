@@ -24,7 +24,7 @@ Partial Public Class MainForm
 
         ' 表示したレコードの位置を求め、現在位置として保持するとともに、サムネイル一覧の該レコード表示もまとめて更新する
         DisplayRecordByID(id)
-        Me.CurrentIndex = IDOrderedList.FindIndex(Function(x) x.ID = id)
+        Me.CurrentIndex = DispOrderedList.FindIndex(Function(x) x.ID = id)
         ' 下段の現在位置に表示させるため、再度サムネイルの取得を行う
         Me.scrollOffset = -1
         UpdateThumbnailStrip(Me.CurrentIndex)
@@ -323,8 +323,11 @@ Partial Public Class MainForm
 
         If IO.File.Exists(filePath) Then
             Try
-                ' Image.FromFile keeps the file open for as long as picMain holds this image.
+                ' Image.FromFile keeps the file open for as long as picMain holds this image. The image
+                ' shown before is released, with its file.
+                Dim oldImage As Image = picMain.Image
                 picMain.Image = Image.FromFile(filePath)
+                oldImage?.Dispose()
                 Me.lblOriginalFilename.Text = Path.GetFileName(filePath)
             Catch ex As Exception
                 MessageBox.Show(TranslationHelper.IfEn("Failed To load the image.", "画像の読み込みに失敗しました。") & vbCrLf & ex.Message, TranslationHelper.IfEn("Error", "エラー"), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -416,7 +419,10 @@ Partial Public Class MainForm
 
             ' 保存（JPEG形式で保存）
             img.Save(newPath, Imaging.ImageFormat.Jpeg)
-            ImageHelper.CreateThumbnail(img, 120).Save(thumbPath, Imaging.ImageFormat.Jpeg)
+            Using thumbImage As Image = ImageHelper.CreateThumbnail(img, 120)
+                thumbImage.Save(thumbPath, Imaging.ImageFormat.Jpeg)
+            End Using
+            img.Dispose()
 
             ' Accessレコード更新
             Dim db = New DAO.DBEngine().OpenDatabase(dbFileFullPath)

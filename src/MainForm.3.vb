@@ -597,7 +597,7 @@ Partial Public Class MainForm
         Dim m As Integer = CInt(Math.Floor((totalSeconds - h * 3600) / 60.0))
         Dim s As Double = totalSeconds - h * 3600 - m * 60
 
-        Return $"{h:  00}h{m:00}m{s:00.0}s"
+        Return $"{h:00}h{m:00}m{s:00.0}s"
     End Function
 
     Private Shared Function FormatDec(degree As Double) As String

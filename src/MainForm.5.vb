@@ -89,6 +89,8 @@ Partial Public Class MainForm
             ' Panels are removed from the end, so the remaining ones stay aligned with displayIDs
             ' by index.
             panel.Controls.RemoveAt(panel.Controls.Count - 1)
+            thumbToolTip.SetToolTip(pic, Nothing)
+            framePanel.Dispose()
         Loop
 
         thumbToolTip.InitialDelay = 1000 ' ポインティング開始から表示まで
@@ -391,7 +393,8 @@ Partial Public Class MainForm
                 tbl.Fields(tableNamesEn(i)).Name = tableNamesJp(i)
             Next
         Catch ex As Exception
-
+            ' The caller reports the failure and does not open the half-converted file.
+            Throw
         Finally
             db.Close()
         End Try

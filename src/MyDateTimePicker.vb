@@ -22,7 +22,7 @@ Public Class MyDateTimePicker
             ' Once a value has been stored, assigning the same date again does not touch the
             ' picker and raises no event. The first assignment always raises one.
             If _value.HasValue Then
-                If _value.Value <> value Then
+                If Not _value.Equals(value) Then
                     _value = value
                     If value IsNot Nothing Then
                         InnerDTP.Value = value

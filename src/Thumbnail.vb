@@ -99,7 +99,7 @@ Public Class Thumbnail
             AddHandler Application.Idle, AddressOf HandleIdle
             firstShown = True
             Dim limitCount As Integer = 50
-            Integer.TryParse(txtMaxResult.Text, limitCount)
+            If Not Integer.TryParse(txtMaxResult.Text, limitCount) Then limitCount = 50
             PerformSearch("", limitCount)
         End If
         Activate()
@@ -322,7 +322,7 @@ Public Class Thumbnail
     Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
         Dim query = searchBox.Text.Trim()
         Dim limitCount As Integer = 50
-        Integer.TryParse(txtMaxResult.Text, limitCount)
+        If Not Integer.TryParse(txtMaxResult.Text, limitCount) Then limitCount = 50
         PerformSearch(query, limitCount)
         Activate()
     End Sub
@@ -344,7 +344,7 @@ Public Class Thumbnail
         ' キーワードをマークする正規表現パターン
         ' 数字・アルファベット・記号（. - _など）・日本語（ひらがな、カタカナ、漢字）を許可
         ' ただし、AND, OR, NOT はキーワード扱いしない
-        Dim pattern As String = "\b(?!AND\b|OR\b|NOT\b)([A-Za-z0-9.\-_\u3040-\u309F\u30A0-\u30FF\u4E00-\u9FAF]+)\b"
+        Dim pattern As String = "\b(?!AND\b|OR\b|NOT\b)([A-Za-z0-9.\-_/\u3040-\u309F\u30A0-\u30FF\u4E00-\u9FAF]+)\b"
         Return Regex.Replace(expression, pattern, "{$1}", RegexOptions.IgnoreCase)
     End Function
     Private Function ExtractKeywords(markedExpression As String) As String()
@@ -365,7 +365,16 @@ Public Class Thumbnail
     Public Sub PerformSearch(query As String, maxCount As Integer)
         Dim IsSqlOK As Boolean = True
         ' The panels are cleared first, so after an error the form shows no thumbnails and 0 hits.
+        Dim oldPanels = FlowPanel.Controls.Cast(Of Control)().ToArray()
         FlowPanel.Controls.Clear()
+        ' The old panels are released: their tooltips, thumbnail bitmaps and window handles.
+        For Each oldPanel In oldPanels
+            For Each ctrl In oldPanel.Controls.Cast(Of Control)().Append(oldPanel)
+                tooltip.SetToolTip(ctrl, Nothing)
+                If TypeOf ctrl Is PictureBox Then DirectCast(ctrl, PictureBox).Image?.Dispose()
+            Next
+            oldPanel.Dispose()
+        Next
         Dim weighted As New List(Of RecordInfo)
         Dim threshold As Integer = GetFavoriteThreshold()
         Dim expression As String = searchBox.Text
@@ -395,6 +404,7 @@ Public Class Thumbnail
                 rs.MoveNext()
             End While
             rs.Close()
+            db.Close()
         Else
             ' クエリが空文字列でない場合は、通常の検索を実行する
             If radSQL.Checked Then
@@ -451,7 +461,7 @@ Public Class Thumbnail
                 If radLogical.Checked Then
                     expressionD = expression
                 Else
-                    words = expression.Split(" "c)  ' スペースで区切る
+                    words = expression.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)  ' スペースで区切る
                     For i As Integer = 0 To words.Length - 1
                         ' Any AND, OR or NOT word makes the whole text a logical expression and
                         ' drops the words already joined. It also switches the radio to Logical
@@ -510,6 +520,8 @@ Public Class Thumbnail
                     $"データベースエラーが発生しました：{vbCrLf}{ex.Message}{vbCrLf}{vbCrLf}SQL：{vbCrLf}{sql}"), TranslationHelper.IfEn("Database Error", "データベースエラー"),
                     MessageBoxButtons.OK,
                     MessageBoxIcon.Error)
+                Finally
+                    db.Close()
                 End Try
             End If
         End If
@@ -763,7 +775,7 @@ Public Class Thumbnail
                                      pnl.BackColor = Color.DimGray
                                      lbl.BackColor = Color.DimGray
                                      Dim senderControl = DirectCast(senderObj, Control) ' Cast to Control
-                                     Dim tooltipText = record.TargetName ' Dynamic tooltip text
+                                     Dim tooltipText = DirectCast(pnl.Tag, RecordInfo).TargetName ' Dynamic tooltip text
                                      Using g = CreateGraphics()
                                          Dim tipFont = SystemFonts.DefaultFont
                                          Dim stringSize = g.MeasureString(tooltipText, tipFont)

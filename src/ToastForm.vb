@@ -1,12 +1,10 @@
 Public Class ToastForm
 
     ''' <summary>
-    ''' MyBase.OnLoad raises Load, so ToastForm_Load runs first and this centring then replaces its
-    ''' position. For example, a 1920x1040 area gives (810, 495).
+    ''' Centres the form first, e.g. (810, 495) in a 1920x1040 area. MyBase.OnLoad then raises Load,
+    ''' and ToastForm_Load moves it to the bottom-right corner.
     ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
-
         ' フォームのサイズがデフォルトの大きさであるうちに位置を調整しておこう
         Dim rect As Rectangle = Screen.PrimaryScreen.WorkingArea
         Me.StartPosition = FormStartPosition.Manual
@@ -14,6 +12,8 @@ Public Class ToastForm
             rect.Left + (rect.Width - Me.Width) \ 2,
             rect.Top + (rect.Height - Me.Height) \ 2
         )
+
+        MyBase.OnLoad(e)
     End Sub
 
     Public Sub New(message As String)

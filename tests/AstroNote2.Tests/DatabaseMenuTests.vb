@@ -34,8 +34,16 @@ Public Class DatabaseMenuTests
         DatabaseSetup.Execute(dbPath, $"CREATE TABLE 撮影データ (ID INT PRIMARY KEY, {String.Join(", ", japanese.Select(Function(c) If(c = "年月日", c & " DATETIME", c)))})")
         DatabaseSetup.Execute(dbPath, "INSERT INTO 撮影データ (ID, 年月日, 対象天体, お気に入り, 選択画像インデックス) VALUES (5, '2019-08-10 00:00:00', 'M8', 0, 0)")
 
+        ' 列の足りない旧形式は、変換の途中で失敗したことを伝えて開かない
+        Dim brokenPath = Path.Combine(Path.GetDirectoryName(dbPath), "Broken.mdb")
+        DatabaseSetup.Execute(brokenPath, $"CREATE TABLE 撮影データ (ID INT PRIMARY KEY, {String.Join(", ", japanese.Take(5))})")
+
         ' ファイル > データベースを開く で選んだファイルに行う変換
         Using form = OpenMainForm(DatabaseWithThreePages())
+            Using answers As New MessageBoxAnswerer(DialogResult.OK)
+                Assert.False(CBool(Invoke(form, "UpdateDatabaseJapaneseToEnglish", brokenPath)))
+                Assert.StartsWith("データベースの確認中にエラーが発生しました。", answers.Messages.Single())
+            End Using
             Using answers As New MessageBoxAnswerer(DialogResult.OK)
                 Invoke(form, "UpdateDatabaseJapaneseToEnglish", dbPath)
                 Invoke(form, "CheckAndAddSystemBFields", dbPath)

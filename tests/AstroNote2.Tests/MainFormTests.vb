@@ -133,6 +133,13 @@ Public Class MainFormTests
             Assert.Equal("Middle M42", form.txtTarget.Text)
             Assert.Equal(2, form.flowPrevNextThumbs.Controls.Count)
             Assert.DoesNotContain(form.ThumbForm.GetAllRecords(), Function(r) r.ID = 2)
+            ' 最後のページも消すと画面は空になり、日付は今日に戻る
+            Using answers As New MessageBoxAnswerer(DialogResult.Yes)
+                form.DeleteCurrentPageToolStripMenuItem.PerformClick()
+                form.DeleteCurrentPageToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("データなし", form.lblIDInfo.Text)
+            Assert.Equal(Date.Today, form.mdtDate.Value.Value.Date)
         End Using
         Assert.Equal(0L, DatabaseFile.Scalar(dbPath, "SELECT COUNT(*) FROM ImageData WHERE ID = 2"))
         Assert.False(File.Exists(imgFile))

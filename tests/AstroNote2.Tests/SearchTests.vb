@@ -21,6 +21,14 @@ Public Class SearchTests
             Assert.True(window.Visible)
             Assert.Equal(2, window.HighlightID)
 
+            ' 件数の欄が空なら 50 件まで
+            window.txtMaxResult.Text = ""
+            Dim firstPanel = window.FlowPanel.Controls(0)
+            Search(window, "")
+            Assert.Equal({1, 2, 3}, FoundIDs(window))
+            ' 前の結果のパネルは捨てられる
+            Assert.True(firstPanel.IsDisposed)
+
             window.radAND.Checked = True
             Search(window, "m31")
             Assert.Equal({2}, FoundIDs(window))
@@ -43,15 +51,24 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub ClickingAResult_ShowsThatPage()
-        Using form = OpenMainForm(DatabaseWithThreePages())
+    Public Sub ClickingAResult_ShowsThatPage_AndNavigationGoesOnFromIt()
+        ' 同じ日の ID 3 と ID 4: 表示順は ID の大きい順、開始時刻の順とは逆
+        Dim dbPath = DatabaseWithThreePages()
+        Execute(dbPath, "UPDATE ImageData SET StartTime = '2024-02-01 23:00:00' WHERE ID = 3")
+        Execute(dbPath, "INSERT INTO ImageData (ID, CaptureDate, StartTime, Title) VALUES (4, '2024-02-01 00:00:00', '2024-02-01 21:00:00', 'Late M45')")
+        Using form = OpenMainForm(dbPath)
             form.btnSearch.PerformClick()
             Pump()
-            Dim panel = form.ThumbForm.FlowPanel.Controls.Cast(Of Control)().First(Function(p) DirectCast(p.Tag, AstroNote2.RecordInfo).ID = 3)
-            Dim picture = panel.Controls.OfType(Of PictureBox)().First()
-            Raise(picture, "OnClick")
+            Dim pictureOf = Function(id As Integer) form.ThumbForm.FlowPanel.Controls.Cast(Of Control)().
+                First(Function(p) DirectCast(p.Tag, AstroNote2.RecordInfo).ID = id).Controls.OfType(Of PictureBox)().First()
+            Raise(pictureOf(3), "OnClick")
             Assert.Equal("Middle M42", form.txtTarget.Text)
             Assert.Equal(3, form.ThumbForm.HighlightID)
+
+            ' ダブルクリックで開いたページの次は、表示順で次に新しいページ
+            Raise(pictureOf(3), "OnDoubleClick")
+            form.btnNext.PerformClick()
+            Assert.Equal("Late M45", form.txtTarget.Text)
         End Using
     End Sub
 

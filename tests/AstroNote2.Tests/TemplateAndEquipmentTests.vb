@@ -28,6 +28,10 @@ Public Class TemplateAndEquipmentTests
             form.btnPrevious.PerformClick()
             form.CopyShootingDataToolStripMenuItem.PerformClick()
             Assert.Equal("2: Middle M42", Clipboard.GetText())
+            ' 知らせは画面の右下に出る
+            Dim toast = Application.OpenForms.OfType(Of AstroNote2.ToastForm)().Last()
+            Dim area = Screen.PrimaryScreen.WorkingArea
+            Assert.Equal(New Point(area.Right - toast.Width - 10, area.Bottom - toast.Height - 10), toast.Location)
             form.CopyInfoToClipboardToolStripMenuItem.PerformClick()
             Dim templateForm = Application.OpenForms.OfType(Of AstroNote2.TemplateClipboardForm)().Single()
             templateForm.lstTemplates.SelectedIndex = 0
