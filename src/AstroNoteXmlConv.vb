@@ -64,7 +64,7 @@ Module AstroNoteXmlConv
         dbEngine.BeginTrans()
         Try
             db.Execute("DELETE * FROM 撮影データ")
-            Dim rs2 As New DaoRecord(db.OpenRecordset("撮影データ"))
+            Dim rs As New DaoRecord(db.OpenRecordset("撮影データ"))
 
             Dim headers As String() = lines(0).Split(vbTab)
             For i As Integer = 1 To lines.Length - 1
@@ -76,50 +76,50 @@ Module AstroNoteXmlConv
 
                 Dim val As Integer
                 Dim dateVal = Nothing
-                rs2.AddNew()
-                rs2("ID") = record("ID")
-                rs2("年月日") = DateTime.Parse(record("年月日"))
-                rs2("撮影地") = record("撮影地")
-                rs2("対象天体") = record("対象天体")
-                rs2("メモ") = record("メモ")
-                rs2("光学系") = record("光学系")
-                rs2("カメラ") = record("カメラ")
-                rs2("ガイド") = record("ガイドと架台")
-                rs2("マウント") = record("ガイドと架台")
+                rs.AddNew()
+                rs("ID") = record("ID")
+                rs("年月日") = DateTime.Parse(record("年月日"))
+                rs("撮影地") = record("撮影地")
+                rs("対象天体") = record("対象天体")
+                rs("メモ") = record("メモ")
+                rs("光学系") = record("光学系")
+                rs("カメラ") = record("カメラ")
+                rs("ガイド") = record("ガイドと架台")
+                rs("マウント") = record("ガイドと架台")
                 Try
                     If DateTime.TryParse(record("撮影開始時刻"), dateVal) Then
-                        rs2("撮影開始時刻") = dateVal
+                        rs("撮影開始時刻") = dateVal
                     End If
                 Catch ex As Exception
                 End Try
                 If Integer.TryParse(record("冷却温度"), val) Then
-                    rs2("冷却温度") = val
+                    rs("冷却温度") = val
                 End If
-                rs2("処理他") = record("フィルター")
+                rs("処理他") = record("フィルター")
                 For i2 = 1 To 6
-                    rs2($"フィルター{i2}") = record($"フィルター{i2}")
+                    rs($"フィルター{i2}") = record($"フィルター{i2}")
                     Dim val2 As Single
                     If Single.TryParse(record($"露出時間{i2}"), val2) Then
-                        rs2($"露出秒数{i2}") = val2
+                        rs($"露出秒数{i2}") = val2
                     End If
                     If Integer.TryParse(record($"コマ数{i2}"), val) Then
-                        rs2($"コマ数{i2}") = val
+                        rs($"コマ数{i2}") = val
                     End If
                     Dim vali As Byte
                     If Byte.TryParse(record($"ビニング{i2}"), vali) Then
-                        rs2($"ビニング{i2}") = vali
+                        rs($"ビニング{i2}") = vali
                     End If
                 Next
-                rs2($"画像A") = $"{CInt(rs2("ID")).ToString("00000")}.jpg"
-                rs2($"元画像A") = record($"元画像")
-                rs2("選択画像インデックス") = 0
+                rs($"画像A") = $"{CInt(rs("ID")).ToString("00000")}.jpg"
+                rs($"元画像A") = record($"元画像")
+                rs("選択画像インデックス") = 0
                 Dim valb As Byte
                 If Byte.TryParse(record($"お気に入り"), valb) Then
-                    rs2("お気に入り") = valb
+                    rs("お気に入り") = valb
                 End If
-                rs2.Update()
+                rs.Update()
             Next
-            rs2.Close()
+            rs.Close()
             dbEngine.CommitTrans()
         Catch
             dbEngine.Rollback()

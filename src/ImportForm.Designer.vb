@@ -101,7 +101,7 @@ Partial Class ImportForm
         '
         Me.lblInformation.AutoSize = True
         Me.lblInformation.Location = New System.Drawing.Point(24, 184)
-        Me.lblInformation.Name = "lblConplete"
+        Me.lblInformation.Name = "lblInformation"
         Me.lblInformation.Size = New System.Drawing.Size(164, 18)
         Me.lblInformation.TabIndex = 8
         Me.lblInformation.Text = "インポートが完了しました。"

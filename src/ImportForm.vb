@@ -97,7 +97,7 @@ Public Class ImportForm
         End If
         ' For example, 3 of 8 gives 0.375, which is formatted as a percentage and trimmed to "38";
         ' total must not be zero.
-        Dim tmpvalue = CStr($"{current / total:p0}").Trim("%"c)
+        Dim tmpvalue = $"{current / total:p0}".Trim("%"c)
         ' A maximum of 100 lets the percentage be used directly as the bar value.
         ProgressBar1.Maximum = 100
         ProgressBar1.Value = Integer.Parse(tmpvalue)

@@ -86,20 +86,20 @@ Public Class ImportFromXml
                     '画像処理
                     rs.Fields("Processing").Value = row("フィルター").ToString
 
-                    For sum As Integer = 1 To 6
+                    For i As Integer = 1 To 6
                         Try
-                            rs.Fields($"Filter{sum}").Value = row($"フィルター{sum}").ToString
+                            rs.Fields($"Filter{i}").Value = row($"フィルター{i}").ToString
                             Dim tmpSingle As Single
-                            If Single.TryParse(row($"露出時間{sum}").ToString, tmpSingle) = True Then
-                                rs.Fields($"ExposureSec{sum}").Value = tmpSingle
+                            If Single.TryParse(row($"露出時間{i}").ToString, tmpSingle) = True Then
+                                rs.Fields($"ExposureSec{i}").Value = tmpSingle
                             End If
                             Dim tmpInt2 As Integer
-                            If Integer.TryParse(row($"コマ数{sum}").ToString, tmpInt2) = True Then
-                                rs.Fields($"FrameCount{sum}").Value = tmpInt2
+                            If Integer.TryParse(row($"コマ数{i}").ToString, tmpInt2) = True Then
+                                rs.Fields($"FrameCount{i}").Value = tmpInt2
                             End If
                             Dim tmpByte As Byte
-                            If Byte.TryParse(row($"ビニング{sum}").ToString, tmpByte) = True Then
-                                rs.Fields($"Binning{sum}").Value = tmpByte
+                            If Byte.TryParse(row($"ビニング{i}").ToString, tmpByte) = True Then
+                                rs.Fields($"Binning{i}").Value = tmpByte
                             End If
                         Catch ex As Exception
                         End Try
@@ -133,7 +133,7 @@ Public Class ImportFromXml
         RaiseEvent Complete()
     End Sub
 
-    '固定天体名検索配列
+    '対象天体を星座名とそれ以降に分ける
     Private Function SplitAtConstellationName(name As String) As String()
         Dim result() As String = name.Split(New Char() {" "c}, 2, StringSplitOptions.RemoveEmptyEntries)
         If result.Length >= 2 AndAlso result(0).EndsWith("座") Then
