@@ -80,8 +80,8 @@ Public Class CreateThumbnail
                     End Using
                 End Using
             Catch ex As Exception
-                ' A failing file only updates the labels, and the loop continues with the next
-                ' file.
+                ' A failing file shows its error and resets the controls, and the loop continues
+                ' with the next file.
                 ImportError(ex)
             End Try
         Next

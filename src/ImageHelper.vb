@@ -27,7 +27,7 @@ Public Module ImageHelper
             rs = db.OpenRecordset("ImageData",
                                      DAO.RecordsetTypeEnum.dbOpenDynaset)
 
-            ' Scans the whole table and deletes only the first row whose ID matches; rows with a
+            ' Walks the table up to the first row whose ID matches and deletes only that row; rows with a
             ' null ID are skipped, so a duplicate ID leaves its later rows in place.
             Do Until rs.EOF
                 If Not IsDBNull(rs.Fields("ID").Value) AndAlso

@@ -85,7 +85,7 @@ Public Class RecordInfo
 
 End Class
 
-' 追加: ThumbnailEventArgsクラスの定義
+' ThumbnailEventArgsクラスの定義
 Public Class ThumbnailEventArgs
     Inherits EventArgs
     ''' <summary>

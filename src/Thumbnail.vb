@@ -12,7 +12,7 @@ Public Class Thumbnail
     Public Event DoubleClickThumbnail(sender As Object, e As ThumbnailEventArgs)
     Public Event InitializationCompleted(sender As Object, e As EventArgs)
     Public Event RecordDeleted(id As Integer)
-    Private records As New List(Of RecordInfo) ' フィルタ結果（表示中）
+    Private records As New List(Of RecordInfo) ' DB から読み込んだ全件
     Private allRecords As New List(Of RecordInfo) ' 全件データ
     Private tooltip As New ToolTip()
     Private InitTimer As New Timer With {.Interval = 100}
@@ -375,7 +375,7 @@ Public Class Thumbnail
             Next
             oldPanel.Dispose()
         Next
-        Dim weighted As New List(Of RecordInfo)
+        Dim results As New List(Of RecordInfo)
         Dim threshold As Integer = GetFavoriteThreshold()
         Dim expression As String = searchBox.Text
         ' Comments are stripped only for the keyword path, e.g. "M31 // galaxy" becomes "M31". SQL
@@ -397,8 +397,8 @@ Public Class Thumbnail
                     Dim id As Integer = CInt(rs.Fields.Item("ID").Value)
                     Dim rec = allRecords.FirstOrDefault(Function(r) r.ID = id)
                     If rec IsNot Nothing Then
-                        weighted.Add(rec)
-                        If weighted.Count >= maxCount Then Exit While
+                        results.Add(rec)
+                        If results.Count >= maxCount Then Exit While
                     End If
                 End If
                 rs.MoveNext()
@@ -417,8 +417,8 @@ Public Class Thumbnail
                             Dim id As Integer = CInt(rs.Fields.Item("ID").Value)
                             Dim rec = allRecords.FirstOrDefault(Function(r) r.ID = id)
                             If rec IsNot Nothing Then
-                                weighted.Add(rec)
-                                If weighted.Count >= maxCount Then Exit While
+                                results.Add(rec)
+                                If results.Count >= maxCount Then Exit While
                             End If
                         End If
                         rs.MoveNext()
@@ -506,8 +506,8 @@ Public Class Thumbnail
                             Dim id As Integer = CInt(rs.Fields.Item("ID").Value)
                             Dim rec = allRecords.FirstOrDefault(Function(r) r.ID = id)
                             If rec IsNot Nothing Then
-                                weighted.Add(rec)
-                                If weighted.Count >= maxCount Then Exit While
+                                results.Add(rec)
+                                If results.Count >= maxCount Then Exit While
                             End If
                         End If
                         rs.MoveNext()
@@ -525,11 +525,11 @@ Public Class Thumbnail
                 End Try
             End If
         End If
-        For Each rec In weighted
+        For Each rec In results
             Dim pnl As Panel = CreateThumbnailPanel(rec)
             FlowPanel.Controls.Add(pnl)
         Next
-        lblMatchCount.Text = TranslationHelper.IfEn($"{weighted.Count} results found.", $"{weighted.Count} 件ヒットしました")
+        lblMatchCount.Text = TranslationHelper.IfEn($"{results.Count} results found.", $"{results.Count} 件ヒットしました")
         If IsSqlOK Then
             ' The history stores the box text as typed, comments included.
             UpdateSearchHistory(searchBox.Text)
@@ -666,22 +666,22 @@ Public Class Thumbnail
     ''' </summary>
     Private Function TokenMatch(record As RecordInfo, token As String) As Boolean
         ' チェックされたフィールドから検索対象を新しく生成
-        Dim NindexField As String = ""
+        Dim searchTarget As String = ""
         For Each chk As CheckBox In Me.Controls.OfType(Of CheckBox)()
             If chk.Checked AndAlso Not String.IsNullOrWhiteSpace(CStr(chk.Tag)) Then
                 Dim fieldValue As String = GetRecordFieldValue(record, CStr(chk.Tag))
                 If Not String.IsNullOrEmpty(fieldValue) Then
-                    If NindexField <> "" Then NindexField &= vbTab
-                    NindexField &= fieldValue
+                    If searchTarget <> "" Then searchTarget &= vbTab
+                    searchTarget &= fieldValue
                 End If
             End If
         Next
-        If String.IsNullOrEmpty(NindexField) Then
+        If String.IsNullOrEmpty(searchTarget) Then
             Return False
         End If
         ' 数字が含まれている場合、前後に数字やスラッシュ(/)やドット(.)があれば除外
         Dim normalizedToken As String = Regex.Replace(token, "(?<=[A-Z]) (?=\d)", "") ' "NGC 13" -> "NGC13"
-        Dim normalizedIndex As String = Regex.Replace(NindexField, "(?<=[A-Z]) (?=\d)", "")
+        Dim normalizedIndex As String = Regex.Replace(searchTarget, "(?<=[A-Z]) (?=\d)", "")
         ' For an empty token, FirstOrDefault gives Chr(0), which is not a digit. IndexOf("") is 0,
         ' so an empty token matches any record with a non-empty field.
         Dim hasBoundaryCondition As Boolean = Char.IsDigit(normalizedToken.FirstOrDefault)
@@ -852,7 +852,7 @@ Public Class Thumbnail
                 Exit For
             End If
         Next
-        ' records（検索結果表示用）も更新
+        ' records も更新
         For i = 0 To records.Count - 1
             If records(i).ID = updated.ID Then
                 records(i) = updated
@@ -926,11 +926,11 @@ Public Class Thumbnail
     ''' Color.Gold.
     ''' </summary>
     Public Function GetFavoriteThreshold() As Integer
-        ' Check each label from LabelFive down to LabelOne
+        ' Check each star label from lblStar5 down to lblStar1
         For level As Integer = 5 To 1 Step -1
-            Dim ClickedLabel = TryCast(Me.Controls.Find($"lblStar{level}", True).FirstOrDefault, Label)
+            Dim lbl = TryCast(Me.Controls.Find($"lblStar{level}", True).FirstOrDefault, Label)
             ' If the label is Gold, return its level
-            If ClickedLabel IsNot Nothing AndAlso ClickedLabel.ForeColor = Color.Gold Then
+            If lbl IsNot Nothing AndAlso lbl.ForeColor = Color.Gold Then
                 Return level
             End If
         Next

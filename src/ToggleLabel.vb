@@ -66,13 +66,13 @@ Public Class ToggleLabel : Inherits Control
                  ControlStyles.OptimizedDoubleBuffer,
                  True)
         ' Hover colors are a lighter gray than the idle colors.
-        BackColorEnterUnchecked = Color.FromArgb(CInt(CByte(128)), CInt(CByte(128)), CInt(CByte(128)))
-        BackColorEnterChecked = Color.FromArgb(CInt(CByte(128)), CInt(CByte(128)), CInt(CByte(128)))
-        BackColorUnchecked = Color.FromArgb(CInt(CByte(64)), CInt(CByte(64)), CInt(CByte(64)))
-        BackColorChecked = Color.FromArgb(CInt(CByte(96)), CInt(CByte(96)), CInt(CByte(96)))
+        BackColorEnterUnchecked = Color.FromArgb(128, 128, 128)
+        BackColorEnterChecked = Color.FromArgb(128, 128, 128)
+        BackColorUnchecked = Color.FromArgb(64, 64, 64)
+        BackColorChecked = Color.FromArgb(96, 96, 96)
         ForeColorEnterUnchecked = Color.White
         ForeColorEnterChecked = Color.White
-        ForeColorUnchecked = Color.FromArgb(CInt(CByte(160)), CInt(CByte(160)), CInt(CByte(160)))
+        ForeColorUnchecked = Color.FromArgb(160, 160, 160)
         ForeColorChecked = Color.White
         TextUnchecked = ""
         TextChecked = ""
