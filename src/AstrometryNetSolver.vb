@@ -245,9 +245,7 @@ Public Class AstrometryNetSolver
         Using client As New HttpClient()
             Dim content As New StringContent(jsonData, Encoding.UTF8, "application/json")
             Dim response As HttpResponseMessage = client.PostAsync(url, content).Result
-            Dim success As Boolean = response.IsSuccessStatusCode
-            Dim responseText As String = response.Content.ReadAsStringAsync().Result
-            Return responseText
+            Return response.Content.ReadAsStringAsync().Result
         End Using
     End Function
 
@@ -272,7 +270,7 @@ Public Class AstrometryNetSolver
     ''' </summary>
     Private Function FormatRA(deg As Double) As String
         ' RAは0〜360度なのでそれを24時間に変換
-        Dim totalSec = CDbl(deg) / 360.0 * 24.0 * 3600.0
+        Dim totalSec = deg / 360.0 * 24.0 * 3600.0
         Dim hour = CInt(Math.Floor(totalSec) \ 3600)
         Dim minute = CInt(Math.Floor(totalSec Mod 3600) \ 60)
         Dim sec = totalSec Mod 60

@@ -41,22 +41,22 @@ Public Class QuariliaCrypt
         ' ===== 5バイト->8バイト変換 =====
         Dim b2(b.Length * 8 / 5 - 1) As Byte  ' 保存領域
 
-        Dim FourBytes As Long = 0   ' 5バイト
+        Dim FiveBytes As Long = 0   ' 5バイト
         Dim b1 As Long = 0          ' 8バイト計
 
         For b8 As Long = 0 To (b.Length - 1) \ 5                                            ' 1回につき5バイトを8文字に変換
-            FourBytes = b8 * 5      ' 5バイト
+            FiveBytes = b8 * 5      ' 5バイト
 
             b1 = b8 * 8             ' 8バイト計
 
-            b2(b1 + 0) = CByte(b(FourBytes) >> 3)
-            b2(b1 + 1) = CByte(((b(FourBytes) And 7) << 2) + (b(FourBytes + 1) >> 6))
-            b2(b1 + 2) = CByte((b(FourBytes + 1) And 63) >> 1)
-            b2(b1 + 3) = CByte(((b(FourBytes + 1) And 1) << 4) + (b(FourBytes + 2) >> 4))
-            b2(b1 + 4) = CByte(((b(FourBytes + 2) And 15) << 1) + (b(FourBytes + 3) >> 7))
-            b2(b1 + 5) = CByte((b(FourBytes + 3) And 127) >> 2)
-            b2(b1 + 6) = CByte(((b(FourBytes + 3) And 3) << 3) + (b(FourBytes + 4) >> 5))
-            b2(b1 + 7) = CByte(b(FourBytes + 4) And 31)
+            b2(b1 + 0) = CByte(b(FiveBytes) >> 3)
+            b2(b1 + 1) = CByte(((b(FiveBytes) And 7) << 2) + (b(FiveBytes + 1) >> 6))
+            b2(b1 + 2) = CByte((b(FiveBytes + 1) And 63) >> 1)
+            b2(b1 + 3) = CByte(((b(FiveBytes + 1) And 1) << 4) + (b(FiveBytes + 2) >> 4))
+            b2(b1 + 4) = CByte(((b(FiveBytes + 2) And 15) << 1) + (b(FiveBytes + 3) >> 7))
+            b2(b1 + 5) = CByte((b(FiveBytes + 3) And 127) >> 2)
+            b2(b1 + 6) = CByte(((b(FiveBytes + 3) And 3) << 3) + (b(FiveBytes + 4) >> 5))
+            b2(b1 + 7) = CByte(b(FiveBytes + 4) And 31)
         Next b8
 
         For b1 = 0 To UBound(b2)
@@ -170,8 +170,7 @@ L0:
     ' === チェックサム計算
     Private Shared monitor As Long
     Private Shared Function checksum(buf As Byte()) As Long
-        Dim retCode As Long = 0
-        Dim csx As Long = &H3A42        ' = 14906初期値
+        Dim csx As Long = &H3A42        ' = 14914初期値
 
         For i As Long = 0 To UBound(buf)
             Dim c As Byte = buf(i)
@@ -184,8 +183,7 @@ L0:
                 t = t \ 2
             Next
         Next
-        retCode = csx
-        Return retCode
+        Return csx
     End Function
     Private Shared Sub Cipher(buffer As Byte(), Optional Rvalue As Long = &H0, Optional A As Long = &H0, Optional B As Long = &H0)
         monitor = Rvalue

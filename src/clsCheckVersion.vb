@@ -101,8 +101,7 @@ Public Class clsCheckVersion
         Dim latest As cVersion = LatestVersion
         If latest Is Nothing Then Return False
 
-        Dim msiUrl As String = latest.msiUrl
-        Return UrlExists(msiUrl)
+        Return UrlExists(latest.msiUrl)
     End Function
 
     Public Function DownloadAndRunMsiIfExists() As Boolean

@@ -67,8 +67,8 @@ Public Class frmAdmin
     End Function
 
     Private Function NewSetupFileName() As String
-        ' Only the first path with ".msi" in it changes: "...\Release\AstroNote2-installer.msi"
-        ' with version "2.1.0" becomes "...\Release\AstroNote2-installer_2.1.0.msi".
+        ' Every ".msi" in the path gets "_" and the version put before it: with version "2.1.00",
+        ' "...\Release\AstroNote2-installer.msi" becomes "...\Release\AstroNote2-installer_2.1.00.msi".
         Return SetupFileName.Replace(".msi", "_" & MySystem.VersionStr & ".msi")
     End Function
 
