@@ -146,24 +146,24 @@ Partial Public Class MainForm
 
     Private Function GetCurrentRecord() As RecordInfo
 
-        Dim newDb = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
-        Dim newRs = newDb.OpenRecordset("SELECT * FROM ImageData WHERE ID = " & CurrentID, DAO.RecordsetTypeEnum.dbOpenSnapshot)
+        Dim db = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
+        Dim rs = db.OpenRecordset("SELECT * FROM ImageData WHERE ID = " & CurrentID, DAO.RecordsetTypeEnum.dbOpenSnapshot)
         Dim rec As RecordInfo = Nothing
-        If Not newRs.EOF Then
+        If Not rs.EOF Then
             rec = New RecordInfo With {
                           .ID = Me.CurrentID,
-                          .place = SafeStr(newRs.Fields("Location")),
-                          .telescope = SafeStr(newRs.Fields("Telescope")),
-                          .Camera = SafeStr(newRs.Fields("Camera")),
-                          .Guide = SafeStr(newRs.Fields("Guiding")),
-                          .Mount = SafeStr(newRs.Fields("Mount")),
-                          .process = SafeStr(newRs.Fields("Processing")),
-                          .CoolingTemp = SafeStr(newRs.Fields("CoolingTemp")),
-                          .DateText = SafeStr(newRs.Fields("CaptureDate"))
+                          .place = SafeStr(rs.Fields("Location")),
+                          .telescope = SafeStr(rs.Fields("Telescope")),
+                          .Camera = SafeStr(rs.Fields("Camera")),
+                          .Guide = SafeStr(rs.Fields("Guiding")),
+                          .Mount = SafeStr(rs.Fields("Mount")),
+                          .process = SafeStr(rs.Fields("Processing")),
+                          .CoolingTemp = SafeStr(rs.Fields("CoolingTemp")),
+                          .DateText = SafeStr(rs.Fields("CaptureDate"))
                       }
         End If
-        newRs.Close()
-        newDb.Close()
+        rs.Close()
+        db.Close()
 
         Return rec
 
@@ -173,9 +173,9 @@ Partial Public Class MainForm
 
         IDOrderedList = New List(Of IDDateTimeInfo)()
 
-        Dim newDb = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
+        Dim db = New DAO.DBEngine().OpenDatabase(dbFileFullPath)
         ' StartTime only breaks ties in the order; it is not kept in the list.
-        Dim rs = newDb.OpenRecordset("SELECT ID, CaptureDate, StartTime FROM ImageData ORDER BY CaptureDate DESC, StartTime DESC", DAO.RecordsetTypeEnum.dbOpenSnapshot)
+        Dim rs = db.OpenRecordset("SELECT ID, CaptureDate, StartTime FROM ImageData ORDER BY CaptureDate DESC, StartTime DESC", DAO.RecordsetTypeEnum.dbOpenSnapshot)
 
         While Not rs.EOF
             ' A row with a null ID loads as 0, the value the rest of the form treats as no record.
@@ -186,7 +186,7 @@ Partial Public Class MainForm
             rs.MoveNext()
         End While
         rs.Close()
-        newDb.Close()
+        db.Close()
 
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class MainForm
             ' Popping into tempStack reverses the order, and popping back restores it, so the
             ' remaining IDs keep their order. For example, top-to-bottom 3,7,5 with 7 removed
             ' becomes 3,5.
-            Dim id As Integer = CInt(navigationStack.Pop())
+            Dim id As Integer = navigationStack.Pop()
             If id <> targetID Then
                 tempStack.Push(id)
             End If
@@ -310,7 +310,7 @@ Partial Public Class MainForm
 
         ' 元に戻す処理
         While tempStack.Count > 0
-            navigationStack.Push(CInt(tempStack.Pop()))
+            navigationStack.Push(tempStack.Pop())
         End While
 
         ' 戻るボタンの有効/無効を更新

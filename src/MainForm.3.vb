@@ -549,8 +549,8 @@ Partial Public Class MainForm
         ' the returned table is empty rather than Nothing.
         Using conn As New OleDbConnection(String.Format("Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0};", dbFileFullPath))
             conn.Open()
-            Using cmd As New OleDbDataAdapter(String.Format("SELECT * FROM ImageData WHERE ID = {0}", CurrentID), conn)
-                cmd.Fill(table)
+            Using adapter As New OleDbDataAdapter(String.Format("SELECT * FROM ImageData WHERE ID = {0}", CurrentID), conn)
+                adapter.Fill(table)
             End Using
         End Using
         Return table
@@ -581,9 +581,9 @@ Partial Public Class MainForm
         End If
         ' These three values are passed to SolveWithAstap as they are, for every image.
         Dim focalLength As Double = 1250  ' mm（望遠鏡焦点距離）
-        Dim pixelSizeMicron As Integer = 3000
-        Dim pixelSizeMm As Double = 3.8
-        Dim resultText As String = AstapSolver.SolveWithAstap(originalImagePath, focalLength, pixelSizeMicron, pixelSizeMm)
+        Dim sensorPixelWidth As Integer = 3000
+        Dim pixelSizeMicron As Double = 3.8
+        Dim resultText As String = AstapSolver.SolveWithAstap(originalImagePath, focalLength, sensorPixelWidth, pixelSizeMicron)
         rtxMemo.AppendText(vbCrLf & "[ASTAP PlateSolve Result]" & vbCrLf & resultText & vbCrLf)
         rtxMemo.SelectionStart = rtxMemo.TextLength
         rtxMemo.ScrollToCaret()

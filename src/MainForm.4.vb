@@ -388,7 +388,7 @@ Partial Public Class MainForm
             ' When originalFilePath is given, it is stored as the source path instead of filePath.
             DAOrs.Fields($"OriginalImage{Chr(65 + index)}").Value = If(originalFilePath <> "", originalFilePath, filePath)
             DAOrs.Fields("SelectedImageIndex").Value = index
-            DAOrs.Update(1, False)
+            DAOrs.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
 
             ' Reloaded after the update so that the list and the display show the new image.
             LoadIDListOrdered()

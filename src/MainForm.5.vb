@@ -147,7 +147,6 @@ Partial Public Class MainForm
     End Function
 
     Private Sub UpdateThumbnailStrip(targetIndex As Integer)
-        Dim panel = flowPrevNextThumbs
         ' The window spans MaxThumbs entries around targetIndex, with the extra one on the
         ' higher-index side when the count is even. With 5: target 10 gives 12 down to 8. With 4:
         ' target 10 gives 12 down to 9.
@@ -346,7 +345,7 @@ Partial Public Class MainForm
             Dim tbl As TableDef
             tbl = db.TableDefs("撮影データ")
             '英語化
-            Dim tableNamesEn = New String() {
+            Dim fieldNamesJa = New String() {
                 "年月日", "撮影地", "対象天体", "星座", "天体種別", "メモ",
                 "光学系", "カメラ", "ガイド", "マウント", "撮影開始時刻", "冷却温度", "処理他",
                 "フィルター1", "露出秒数1", "コマ数1", "ビニング1",
@@ -365,9 +364,9 @@ Partial Public Class MainForm
                 "お気に入り", "タグ",
                 "選択画像インデックス", "元画像A", "元画像B", "元画像C", "元画像D", "合計日数"
             }
-            ' The two arrays pair by position. Each field named in tableNamesEn is renamed to the
-            ' entry at the same index in tableNamesJp, so both need the same length and order.
-            Dim tableNamesJp = New String() {
+            ' The two arrays pair by position. Each field named in fieldNamesJa is renamed to the
+            ' entry at the same index in fieldNamesEn, so both need the same length and order.
+            Dim fieldNamesEn = New String() {
                 "CaptureDate", "Location", "Title", "Constellation", "ObjectType", "Memo",
                 "Telescope", "Camera", "Guiding", "Mount", "StartTime", "CoolingTemp", "Processing",
                 "Filter1", "ExposureSec1", "FrameCount1", "Binning1",
@@ -389,8 +388,8 @@ Partial Public Class MainForm
             ' The table is renamed first. tbl still refers to the same TableDef, so the field
             ' renames that follow apply to it.
             tbl.Name = "ImageData"
-            For i = 0 To tableNamesEn.Length - 1
-                tbl.Fields(tableNamesEn(i)).Name = tableNamesJp(i)
+            For i = 0 To fieldNamesJa.Length - 1
+                tbl.Fields(fieldNamesJa(i)).Name = fieldNamesEn(i)
             Next
         Catch ex As Exception
             ' The caller reports the failure and does not open the half-converted file.

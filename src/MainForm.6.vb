@@ -13,15 +13,15 @@ Partial Public Class MainForm
 
         ' SelectedImageIndex must be 0 to 3, or the array lookup throws. Index 0 maps to an empty
         ' suffix, so the first image is named without a variation letter.
-        Dim VariationTypeFirstEn = variationsEn(CInt(IDX_RemoveImage))
-        Dim VariationTypeFirstJa = variationsJa(CInt(IDX_RemoveImage))
+        Dim variationNameEn = variationsEn(CInt(IDX_RemoveImage))
+        Dim variationNameJa = variationsJa(CInt(IDX_RemoveImage))
 
         ' Button2 makes No the default, so pressing Enter does not delete the image.
         Dim result As DialogResult =
             MessageBox.Show(
             TranslationHelper.IfEn(
-              $"Are you sure you want to delete the current image {VariationTypeFirstEn}?",
-              $"現在の画像{VariationTypeFirstJa}を削除していいですか？"),
+              $"Are you sure you want to delete the current image {variationNameEn}?",
+              $"現在の画像{variationNameJa}を削除していいですか？"),
             TranslationHelper.IfEn(
               "Confirm",
               "確認"),
@@ -85,8 +85,7 @@ Partial Public Class MainForm
         Sub(s, ev)
             ' With MaxSelectionCount set to 1, the range is pinned to the single clicked day.
             cal.SetSelectionRange(ev.Start, ev.Start)
-            Dim D = ev.Start
-            lstDates.Items.Add(D.ToString("yyyy/MM/dd"))
+            lstDates.Items.Add(ev.Start.ToString("yyyy/MM/dd"))
 
             SortListBoxDescending(lstDates)
             UpdateTotalDays()
@@ -210,14 +209,6 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub ApplyDateFormat(lst As ListBox)
-        ' カルチャの設定
-        Dim culture As System.Globalization.CultureInfo
-        If TranslationHelper.IsEn Then
-            culture = New System.Globalization.CultureInfo("en-US") ' 英語フォーマット
-        Else
-            culture = New System.Globalization.CultureInfo("ja-JP") ' 日本語フォーマット
-        End If
-
         ' ListBox の各項目をソート順に取得し、適切なフォーマットに変換
         Dim items As List(Of DateTime) = lst.Items.Cast(Of String)().Select(
         Function(s) DateTime.Parse(s, System.Globalization.CultureInfo.InvariantCulture)).OrderByDescending(Function(d) d).ToList()
@@ -392,31 +383,31 @@ Partial Public Class MainForm
 
             ' 新しいリストを作成
             Dim updatedFrameDataList(8) As FrameData
-            Dim currentIndex As Integer = 1
+            Dim writeIndex As Integer = 1
 
             ' 1. ターゲット行より前の行を移動
             For i As Integer = 1 To targetRow - 1
                 If i <> sourceRow Then
-                    updatedFrameDataList(currentIndex) = frameDataList(i)
-                    currentIndex += 1
+                    updatedFrameDataList(writeIndex) = frameDataList(i)
+                    writeIndex += 1
                 End If
             Next
 
             ' 2. ソース行のデータをターゲット行に移動
-            updatedFrameDataList(currentIndex) = sourceData
-            currentIndex += 1
+            updatedFrameDataList(writeIndex) = sourceData
+            writeIndex += 1
 
             ' 3. ターゲット行以降でソース行を除く行を移動
             For i As Integer = targetRow To 8
                 If i <> sourceRow Then
-                    updatedFrameDataList(currentIndex) = frameDataList(i)
-                    currentIndex += 1
-                    If currentIndex > 8 Then Exit For ' インデックスオーバーを防ぐ
+                    updatedFrameDataList(writeIndex) = frameDataList(i)
+                    writeIndex += 1
+                    If writeIndex > 8 Then Exit For ' インデックスオーバーを防ぐ
                 End If
             Next
 
             ' 4. 残りを空白データで埋める
-            For i As Integer = currentIndex To 8
+            For i As Integer = writeIndex To 8
                 updatedFrameDataList(i) = New FrameData()
             Next
 
@@ -437,23 +428,23 @@ Partial Public Class MainForm
 
         ' ターゲットシステムの更新
         Dim updatedTargetFrameDataList(8) As FrameData
-        Dim currentIndex As Integer = 1
+        Dim writeIndex As Integer = 1
 
         ' ターゲット行より前のデータを保持
         For i As Integer = 1 To targetRow - 1
-            updatedTargetFrameDataList(currentIndex) = targetFrameDataList(i)
-            currentIndex += 1
+            updatedTargetFrameDataList(writeIndex) = targetFrameDataList(i)
+            writeIndex += 1
         Next
 
         ' ソースデータをターゲットに挿入
-        updatedTargetFrameDataList(currentIndex) = sourceData
-        currentIndex += 1
+        updatedTargetFrameDataList(writeIndex) = sourceData
+        writeIndex += 1
 
         ' ターゲット行以降の既存データを移動
         For i As Integer = targetRow To 8
-            If currentIndex <= 8 Then
-                updatedTargetFrameDataList(currentIndex) = targetFrameDataList(i)
-                currentIndex += 1
+            If writeIndex <= 8 Then
+                updatedTargetFrameDataList(writeIndex) = targetFrameDataList(i)
+                writeIndex += 1
             End If
         Next
 
@@ -469,19 +460,19 @@ Partial Public Class MainForm
         Next
 
         ' ソースデータの削除とデータ移動
-        currentIndex = 1
-        ' The source system is compacted in place. This is possible because currentIndex never
+        writeIndex = 1
+        ' The source system is compacted in place. This is possible because writeIndex never
         ' passes i, so each row is read before its slot is overwritten. Row 8 is then left for a
         ' blank.
         For i As Integer = 1 To 8
             If i <> sourceRow Then
-                sourceFrameDataList(currentIndex) = sourceFrameDataList(i)
-                currentIndex += 1
+                sourceFrameDataList(writeIndex) = sourceFrameDataList(i)
+                writeIndex += 1
             End If
         Next
 
         ' 空白データで残りを埋める
-        For i As Integer = currentIndex To 8
+        For i As Integer = writeIndex To 8
             sourceFrameDataList(i) = New FrameData()
         Next
 
@@ -508,14 +499,12 @@ Partial Public Class MainForm
           TryCast(Controls.Find($"togBinning{SysID}{rowIndex}", True).FirstOrDefault(), ToggleLabel)
 
         ' FrameData オブジェクトを作成して値を設定
-        Dim result As New FrameData() With {
+        Return New FrameData() With {
         .Filter = If(cboFilter?.Text, ""),
         .Exposure = If(txtExposure?.Text, ""),
         .Count = If(txtCount?.Text, ""),
         .Binning = If(togBinning?.Checked, False)
     }
-
-        Return result
     End Function
 
     ' フレームデータのセット
@@ -655,14 +644,12 @@ Partial Public Class MainForm
                               settingsForm As EquipmentSettings) As String
         Try
             ' JSON を生成して保存
-            Dim EquipmentJson As String =
-                            json_io.BuildJson("Telescope", settingsForm.txtTelescope.Text.Trim(),
+            Return json_io.BuildJson("Telescope", settingsForm.txtTelescope.Text.Trim(),
                                       "Camera", settingsForm.txtCamera.Text.Trim(),
                                       "Guiding", settingsForm.txtGuiding.Text.Trim(),
                                       "Mount", settingsForm.txtMount.Text.Trim(),
                                       "Filter", settingsForm.txtFilter.Text.Trim()
                                       )
-            Return EquipmentJson
         Catch ex As Exception
             ' An empty string here is saved as the setting, so the next load falls back to blank
             ' fields and the default filters.

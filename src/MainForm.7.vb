@@ -5,8 +5,6 @@ Imports System.Net.Http
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    'Windows フォーム デザイナーで必要です。
-
     ' --- 機材関連 ---
     Private Sub UpdateEquipmentComboBoxes(ByVal equipmentJson As String)
         ' An exception stops the remaining steps, but lists already filled keep their new items.

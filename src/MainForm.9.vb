@@ -36,13 +36,13 @@ Partial Public Class MainForm
         AddEditHandlers(Me)
 
         ' 日本語の列位置（デザイン時）と英語の列位置（ダミー）を覚えておく
-        XPosOfcboExposureJa = txtExposure1.Left
+        XPosOftxtExposureJa = txtExposure1.Left
         XPosOftxtExposureEn = txtExposureEnDummy.Left
         XPosOflblSecJa = lblSec1.Left
         XPosOflblSecEn = lblSec1.Left
         XPosOftxtCountJa = txtCount1.Left
         XPosOftxtCountEn = txtCountEnDummy.Left
-        XPosOfcboExposureBJa = txtExposureB1.Left
+        XPosOftxtExposureBJa = txtExposureB1.Left
         XPosOftxtExposureBEn = txtExposureEnDummyB.Left
         XPosOflblSecBJa = lblSecB1.Left
         XPosOflblSecBEn = lblSecB1.Left
@@ -353,10 +353,10 @@ Partial Public Class MainForm
     Private Sub ExposureAndFrameCountOrder()
         Dim en As Boolean = TranslationHelper.IsEn
         For i As Integer = 1 To 8
-            Controls.Find($"txtExposure{i}", True)(0).Left = If(en, XPosOftxtExposureEn, XPosOfcboExposureJa)
+            Controls.Find($"txtExposure{i}", True)(0).Left = If(en, XPosOftxtExposureEn, XPosOftxtExposureJa)
             Controls.Find($"lblSec{i}", True)(0).Left = If(en, XPosOflblSecEn, XPosOflblSecJa)
             Controls.Find($"txtCount{i}", True)(0).Left = If(en, XPosOftxtCountEn, XPosOftxtCountJa)
-            Controls.Find($"txtExposureB{i}", True)(0).Left = If(en, XPosOftxtExposureBEn, XPosOfcboExposureBJa)
+            Controls.Find($"txtExposureB{i}", True)(0).Left = If(en, XPosOftxtExposureBEn, XPosOftxtExposureBJa)
             Controls.Find($"lblSecB{i}", True)(0).Left = If(en, XPosOflblSecBEn, XPosOflblSecBJa)
             Controls.Find($"txtCountB{i}", True)(0).Left = If(en, XPosOftxtCountBEn, XPosOftxtCountBJa)
         Next

@@ -59,12 +59,12 @@ Partial Public Class MainForm
     ' テキストフィールドの更新でコンボボックスを更新した時のイベント処理を抑制するため
     Private IgnoreDateChange As Boolean
 
-    ' コンボボックスや露出時間等のコントロールのY座標はフォームデザインから固定のため
-    ' 言語切換時に行ずらしする場合にそれを読み込んでおく変数
-    Private XPosOfcboExposureJa As Integer
+    ' 露出時間等のコントロールのX座標（列位置）はフォームデザインから固定のため
+    ' 言語切換時に列を並べ替える場合にそれを読み込んでおく変数
+    Private XPosOftxtExposureJa As Integer
     ''' <summary>
-    ''' The Ja and En fields of the exposure column name different controls, cboExposure for
-    ''' Japanese and txtExposure for English, so each language keeps the position of its own
+    ''' The Ja and En fields of the exposure column name different controls, txtExposure1 for
+    ''' Japanese and txtExposureEnDummy for English, so each language keeps the position of its own
     ''' control.
     ''' </summary>
     Private XPosOftxtExposureEn As Integer
@@ -77,7 +77,7 @@ Partial Public Class MainForm
     ''' These six repeat the A fields for the B controls; a position added to one set needs its
     ''' counterpart in the other.
     ''' </summary>
-    Private XPosOfcboExposureBJa As Integer
+    Private XPosOftxtExposureBJa As Integer
     Private XPosOftxtExposureBEn As Integer
     Private XPosOflblSecBJa As Integer
     Private XPosOflblSecBEn As Integer
@@ -105,7 +105,7 @@ Partial Public Class MainForm
     Private FirstThumbnailIndex As Integer
     Private LastThumbnailIndex As Integer
 
-    ' ドラッグでコンボボックスを回転していた時のスタート地点 
+    ' サムネールのドラッグでスクロールを始めた時のスタート地点
     Private dragStartX As Integer
     ''' <summary>
     ''' Kept beside dragStartX as the index values at the moment the drag began, so they stay fixed
@@ -114,10 +114,10 @@ Partial Public Class MainForm
     Private dragStartFirstIndex As Integer
     Private dragStartLastIndex As Integer
 
-    ' 他画像からの画像コピー
+    ' サムネールのドラッグ中
     Private isDraggingThumbs As Boolean
     ''' <summary>
-    ''' The default 0 does not show whether a drag is under way; isDraggingThumbs does.
+    ''' The default 0 does not show whether a drag is under way; isDraggingFrameData does.
     ''' </summary>
     Private dragSourceRowIndex As Integer
     Private dragSourceSystem As String ' "A" or "B"
